@@ -235,7 +235,7 @@ Module BroVAst_Bruchkantenansicht1
     ''' </summary>
     Public Sub PrepareBreakView(ByVal ByteAlignment As Byte, ByVal oDrawingDoc As DrawingDoc, ByVal oSettings As PMPSettings, ByVal oPMP As PropertyManagerPage2, _
                                 ByRef oSWApp As SldWorks, ByVal tblBreakViews As DataTable, ByVal adblPositionOriginal() As Double, _
-                                ByVal adblOutlineOriginal() As Double, ByVal bOriginalBreakLines As Boolean)
+                                ByVal adblOutlineOriginal() As Double, Optional ByVal bOriginalBreakLines As Boolean = False)
 
         Dim oView As View = oSettings.moDrawingView
         Dim iRow As Integer

@@ -7,7 +7,7 @@ Imports Microsoft.VisualBasic
 Imports System.Reflection
 Imports System.Diagnostics
 
-Module CommonFunctions
+Partial Module CommonFunctions
 
 
     'To be checked at each version

@@ -3,7 +3,7 @@
 ''' calculates.
 ''' </summary>
 Public Class PMPageHandlerBreak
-    Inherits SolidWorks.Interop.swpublished.PropertyManagerPage2Handler5
+    Implements SolidWorks.Interop.swpublished.PropertyManagerPage2Handler5
 
 #Region "Declarations"
     Dim iSwApp As SolidWorks.Interop.sldworks.SldWorks
@@ -67,7 +67,7 @@ Public Class PMPageHandlerBreak
     ''' preview, because an unchanged preview is already on the view. Cancel removes all break lines
     ''' and restores the saved originals and their gap.
     ''' </summary>
-    Public Sub AfterClose()
+    Public Sub AfterClose() Implements SolidWorks.Interop.swpublished.PropertyManagerPage2Handler5.AfterClose
         Dim bRet As Boolean
         Dim i As Integer
         Dim swModDoc As SolidWorks.Interop.sldworks.ModelDoc2
@@ -142,7 +142,7 @@ Public Class PMPageHandlerBreak
     ''' The first activation has no group references yet, so earlier check states are restored only
     ''' on later activations. This method relies on init2 having supplied moSettingObjects.
     ''' </summary>
-    Public Sub AfterActivation()
+    Public Sub AfterActivation() Implements SolidWorks.Interop.swpublished.PropertyManagerPage2Handler5.AfterActivation
         mbSettingsChanged = False
         If mbPMPAlreadyActivated Then
             PMPGroupVertical.Checked = mbGroupCheckedVert
@@ -197,7 +197,7 @@ Public Class PMPageHandlerBreak
         mbPMPAlreadyActivated = True
     End Sub
 
-    Public Sub OnCheckboxCheck(ByVal id As Integer, ByVal status As Boolean)
+    Public Sub OnCheckboxCheck(ByVal id As Integer, ByVal status As Boolean) Implements SolidWorks.Interop.swpublished.PropertyManagerPage2Handler5.OnCheckboxCheck
         Select Case id
             Case 20
                 mbSettingsChanged = True
@@ -207,7 +207,7 @@ Public Class PMPageHandlerBreak
         End Select
     End Sub
 
-    Public Sub OnClose(ByVal reason As Integer)
+    Public Sub OnClose(ByVal reason As Integer) Implements SolidWorks.Interop.swpublished.PropertyManagerPage2Handler5.OnClose
         If reason = SolidWorks.Interop.swconst.swPropertyManagerPageCloseReasons_e.swPropertyManagerPageClose_Okay Then
             mbOKbeforeClose = True
             ' Captured here with bRefresh False, so the settings are also persisted. Any other
@@ -219,15 +219,15 @@ Public Class PMPageHandlerBreak
 
     End Sub
 
-    Public Sub OnComboboxEditChanged(ByVal id As Integer, ByVal text As String)
+    Public Sub OnComboboxEditChanged(ByVal id As Integer, ByVal text As String) Implements SolidWorks.Interop.swpublished.PropertyManagerPage2Handler5.OnComboboxEditChanged
     End Sub
 
-    Public Function OnActiveXControlCreated(ByVal id As Integer, ByVal status As Boolean) As Integer
+    Public Function OnActiveXControlCreated(ByVal id As Integer, ByVal status As Boolean) As Integer Implements SolidWorks.Interop.swpublished.PropertyManagerPage2Handler5.OnActiveXControlCreated
         Return -1
     End Function
 
 #Region "Buttondrücke"
-    Public Sub OnButtonPress(ByVal id As Integer)
+    Public Sub OnButtonPress(ByVal id As Integer) Implements SolidWorks.Interop.swpublished.PropertyManagerPage2Handler5.OnButtonPress
         Select Case id
             Case 11
                 ' mbRefresh tells AfterClose that preview breaks may exist even when no originals
@@ -281,7 +281,7 @@ Public Class PMPageHandlerBreak
     End Sub
 #End Region
 
-    Public Sub OnComboboxSelectionChanged(ByVal id As Integer, ByVal item As Integer)
+    Public Sub OnComboboxSelectionChanged(ByVal id As Integer, ByVal item As Integer) Implements SolidWorks.Interop.swpublished.PropertyManagerPage2Handler5.OnComboboxSelectionChanged
         Select Case id
             Case 19
                 mbSettingsChanged = True
@@ -290,7 +290,7 @@ Public Class PMPageHandlerBreak
         End Select
     End Sub
 
-    Public Sub OnGroupCheck(ByVal id As Integer, ByVal status As Boolean)
+    Public Sub OnGroupCheck(ByVal id As Integer, ByVal status As Boolean) Implements SolidWorks.Interop.swpublished.PropertyManagerPage2Handler5.OnGroupCheck
         Select Case id
             Case 1
                 mbSettingsChanged = True
@@ -299,15 +299,15 @@ Public Class PMPageHandlerBreak
         End Select
     End Sub
 
-    Public Sub OnGroupExpand(ByVal id As Integer, ByVal status As Boolean)
+    Public Sub OnGroupExpand(ByVal id As Integer, ByVal status As Boolean) Implements SolidWorks.Interop.swpublished.PropertyManagerPage2Handler5.OnGroupExpand
     End Sub
 
-    Public Function OnHelp() As Boolean
+    Public Function OnHelp() As Boolean Implements SolidWorks.Interop.swpublished.PropertyManagerPage2Handler5.OnHelp
         ShowHelp(iSwApp)
         Return True
     End Function
 
-    Public Function OnPreview() As Boolean
+    Public Function OnPreview() As Boolean Implements SolidWorks.Interop.swpublished.PropertyManagerPage2Handler5.OnPreview
         Refresh()
     End Function
 
@@ -315,7 +315,7 @@ Public Class PMPageHandlerBreak
     ''' Accepts only drawing views in selection box 10. Detail views and a Nothing selection are
     ''' rejected.
     ''' </summary>
-    Public Function OnSubmitSelection(ByVal Id As Integer, ByVal Selection As Object, ByVal SelType As Integer, ByRef ItemText As String) As Boolean
+    Public Function OnSubmitSelection(ByVal Id As Integer, ByVal Selection As Object, ByVal SelType As Integer, ByRef ItemText As String) As Boolean Implements SolidWorks.Interop.swpublished.PropertyManagerPage2Handler5.OnSubmitSelection
         Select Case Id
             Case 10
                 Dim swModDoc As SolidWorks.Interop.sldworks.ModelDoc2
@@ -481,28 +481,28 @@ Public Class PMPageHandlerBreak
         End Select
     End Function
 
-    Public Function OnTabClicked(ByVal Id As Integer) As Boolean
+    Public Function OnTabClicked(ByVal Id As Integer) As Boolean Implements SolidWorks.Interop.swpublished.PropertyManagerPage2Handler5.OnTabClicked
     End Function
 
 #Region "Textbox-Handlers"
 
-    Public Function OnKeystroke(ByVal Wparam As Integer, ByVal Message As Integer, ByVal Lparam As Integer, ByVal Id As Integer) As Boolean
+    Public Function OnKeystroke(ByVal Wparam As Integer, ByVal Message As Integer, ByVal Lparam As Integer, ByVal Id As Integer) As Boolean Implements SolidWorks.Interop.swpublished.PropertyManagerPage2Handler5.OnKeystroke
     End Function
 
 #End Region
 
-    Public Sub OnListboxSelectionChanged(ByVal id As Integer, ByVal item As Integer)
+    Public Sub OnListboxSelectionChanged(ByVal id As Integer, ByVal item As Integer) Implements SolidWorks.Interop.swpublished.PropertyManagerPage2Handler5.OnListboxSelectionChanged
         mbSettingsChanged = True
         ' Any list change invalidates the refresh state.
         BroVAst_Bruchkantenansicht1.mbRefresh = False
 
     End Sub
 
-    Public Function OnNextPage() As Boolean
+    Public Function OnNextPage() As Boolean Implements SolidWorks.Interop.swpublished.PropertyManagerPage2Handler5.OnNextPage
         Return True
     End Function
 
-    Public Sub OnNumberboxChanged(ByVal id As Integer, ByVal val As Double)
+    Public Sub OnNumberboxChanged(ByVal id As Integer, ByVal val As Double) Implements SolidWorks.Interop.swpublished.PropertyManagerPage2Handler5.OnNumberboxChanged
         Select Case id
             Case 22
                 ' Negative gaps are set back to 0.
@@ -513,23 +513,23 @@ Public Class PMPageHandlerBreak
         End Select
     End Sub
 
-    Public Sub OnOptionCheck(ByVal id As Integer)
+    Public Sub OnOptionCheck(ByVal id As Integer) Implements SolidWorks.Interop.swpublished.PropertyManagerPage2Handler5.OnOptionCheck
     End Sub
 
-    Public Function OnPreviousPage() As Boolean
+    Public Function OnPreviousPage() As Boolean Implements SolidWorks.Interop.swpublished.PropertyManagerPage2Handler5.OnPreviousPage
         Return True
     End Function
 
-    Public Sub OnSelectionboxCalloutCreated(ByVal id As Integer)
+    Public Sub OnSelectionboxCalloutCreated(ByVal id As Integer) Implements SolidWorks.Interop.swpublished.PropertyManagerPage2Handler5.OnSelectionboxCalloutCreated
     End Sub
 
-    Public Sub OnSelectionboxCalloutDestroyed(ByVal id As Integer)
+    Public Sub OnSelectionboxCalloutDestroyed(ByVal id As Integer) Implements SolidWorks.Interop.swpublished.PropertyManagerPage2Handler5.OnSelectionboxCalloutDestroyed
     End Sub
 
-    Public Sub OnSelectionboxFocusChanged(ByVal Id As Integer)
+    Public Sub OnSelectionboxFocusChanged(ByVal Id As Integer) Implements SolidWorks.Interop.swpublished.PropertyManagerPage2Handler5.OnSelectionboxFocusChanged
     End Sub
 
-    Public Sub OnSelectionboxListChanged(ByVal id As Integer, ByVal item As Integer)
+    Public Sub OnSelectionboxListChanged(ByVal id As Integer, ByVal item As Integer) Implements SolidWorks.Interop.swpublished.PropertyManagerPage2Handler5.OnSelectionboxListChanged
         If id = 10 Then
             ' When item is 0, both groups are unchecked, the view is released and the initial
             ' message is shown again.
@@ -547,18 +547,18 @@ Public Class PMPageHandlerBreak
         End If
     End Sub
 
-    Public Sub OnTextboxChanged(ByVal id As Integer, ByVal text As String)
+    Public Sub OnTextboxChanged(ByVal id As Integer, ByVal text As String) Implements SolidWorks.Interop.swpublished.PropertyManagerPage2Handler5.OnTextboxChanged
     End Sub
 
 #Region "Standard-N/A-Funktionen"
 
-    Public Sub OnPopupMenuItem(ByVal Id As Integer)
+    Public Sub OnPopupMenuItem(ByVal Id As Integer) Implements SolidWorks.Interop.swpublished.PropertyManagerPage2Handler5.OnPopupMenuItem
     End Sub
 
-    Public Sub OnPopupMenuItemUpdate(ByVal Id As Integer, ByRef retval As Integer)
+    Public Sub OnPopupMenuItemUpdate(ByVal Id As Integer, ByRef retval As Integer) Implements SolidWorks.Interop.swpublished.PropertyManagerPage2Handler5.OnPopupMenuItemUpdate
     End Sub
 
-    Public Sub OnSliderPositionChanged(ByVal Id As Integer, ByVal Value As Double)
+    Public Sub OnSliderPositionChanged(ByVal Id As Integer, ByVal Value As Double) Implements SolidWorks.Interop.swpublished.PropertyManagerPage2Handler5.OnSliderPositionChanged
         Select Case Id
             Case 12
                 ' Any of the four sliders marks the settings as changed.
@@ -573,7 +573,7 @@ Public Class PMPageHandlerBreak
     End Sub
 
 
-    Public Sub OnSliderTrackingCompleted(ByVal Id As Integer, ByVal Value As Double)
+    Public Sub OnSliderTrackingCompleted(ByVal Id As Integer, ByVal Value As Double) Implements SolidWorks.Interop.swpublished.PropertyManagerPage2Handler5.OnSliderTrackingCompleted
         Select Case Id
             Case 12
                 mbSettingsChanged = True
@@ -586,10 +586,10 @@ Public Class PMPageHandlerBreak
         End Select
     End Sub
 
-    Public Sub OnUndo()
+    Public Sub OnUndo() Implements SolidWorks.Interop.swpublished.PropertyManagerPage2Handler5.OnUndo
     End Sub
 
-    Public Sub OnWhatsNew()
+    Public Sub OnWhatsNew() Implements SolidWorks.Interop.swpublished.PropertyManagerPage2Handler5.OnWhatsNew
     End Sub
 #End Region
 #End Region

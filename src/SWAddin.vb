@@ -421,6 +421,23 @@ Partial Public Class SwAddin
         End While
     End Sub
 
+    ''' <summary>
+    ''' The SldWorks_* functions answer the host's application events.
+    ''' </summary>
+    Sub AttachSWEvents()
+        AddHandler SwEventPtr.ActiveDocChangeNotify, AddressOf Me.SldWorks_ActiveDocChangeNotify
+        AddHandler SwEventPtr.DocumentLoadNotify, AddressOf Me.SldWorks_DocumentLoadNotify
+        AddHandler SwEventPtr.FileNewNotify2, AddressOf Me.SldWorks_FileNewNotify2
+        AddHandler SwEventPtr.ActiveModelDocChangeNotify, AddressOf Me.SldWorks_ActiveModelDocChangeNotify
+    End Sub
+
+    Sub DetachSWEvents()
+        RemoveHandler SwEventPtr.ActiveDocChangeNotify, AddressOf Me.SldWorks_ActiveDocChangeNotify
+        RemoveHandler SwEventPtr.DocumentLoadNotify, AddressOf Me.SldWorks_DocumentLoadNotify
+        RemoveHandler SwEventPtr.FileNewNotify2, AddressOf Me.SldWorks_FileNewNotify2
+        RemoveHandler SwEventPtr.ActiveModelDocChangeNotify, AddressOf Me.SldWorks_ActiveModelDocChangeNotify
+    End Sub
+
     Sub DetachEventHandlers()
         DetachSWEvents()
 

@@ -373,6 +373,15 @@ Namespace My
                 Me("bCalcCrossHatches") = value
             End Set
         End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("BrokenViewAssistant_en.chm")>  _
+        Public ReadOnly Property HelpFileName() As String
+            Get
+                Return CType(Me("HelpFileName"),String)
+            End Get
+        End Property
     End Class
 End Namespace
 

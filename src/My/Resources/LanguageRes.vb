@@ -5,7 +5,7 @@ Namespace My.Resources
     ''' property of a module, so assigning a new value changes that text for every later read in the
     ''' process.
     ''' </summary>
-    Friend Module LanguageRes
+    Friend Module LanguageResTexts
         Public Property Cmd_Create_BreakLines As String = "Create Breaklines"
         Public Property ConnectSW As String = "Connect SolidWorks"
         Public Property Cmd_Create_DummyCurve As String = "Create DummyCurves"

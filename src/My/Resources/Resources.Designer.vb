@@ -120,6 +120,15 @@ Namespace My.Resources
         End Property
         
         '''<summary>
+        '''  Sucht eine lokalisierte Zeichenfolge, die Unknown error ähnelt.
+        '''</summary>
+        Friend Shared ReadOnly Property ErrorMsg_UnknownError() As String
+            Get
+                Return ResourceManager.GetString("ErrorMsg_UnknownError", resourceCulture)
+            End Get
+        End Property
+        
+        '''<summary>
         '''  Sucht eine lokalisierte Zeichenfolge, die This License is not accepted: ähnelt.
         '''</summary>
         Friend Shared ReadOnly Property Failure_LicenseNotValid() As String
