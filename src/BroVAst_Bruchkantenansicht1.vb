@@ -532,8 +532,8 @@ Module BroVAst_Bruchkantenansicht1
 
             Else
 
-                lCount2 = CLng(tblBreakViews.Rows(iBound - iRow).Item(3))           'Orientation
-                lCount3 = CLng(tblBreakViews.Rows(iBound - iRow).Item(2))           'Style
+                lCount2 = CLng(tblBreakViews.Rows(iRow).Item(3))           'Orientation
+                lCount3 = CLng(tblBreakViews.Rows(iRow).Item(2))           'Style
                 ' ReDim without Preserve zeroes the array, so the kept-length term adds nothing
                 ' and breaks go exactly to the stored positions.
                 ReDim dblDistAfterShorteningFinal(iBound)

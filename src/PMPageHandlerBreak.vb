@@ -44,6 +44,10 @@ Public Class PMPageHandlerBreak
     Dim mbOriginalBreakLinesSaved As Boolean
     Dim mdblOriginalBreakLineGap As Double
     Public maAllCurveParams As Double(,)
+    ''' <summary>
+    ''' The X/Y points of the view last read, kept for the next computation of the same view.
+    ''' </summary>
+    Dim tblViewCoordinates As New DataTable
 #End Region
 
 #Region "PMP-Initialization-Functions"
@@ -647,7 +651,6 @@ Public Class PMPageHandlerBreak
         Dim tblOriginalBreakViews As DataTable
         Dim tblOriginalBreakViewsW As DataTable
         Dim tblOriginalBreakViewsH As DataTable
-        Dim tblViewCoordinates As New DataTable
 
         iSwApp.CommandInProgress = True
 
@@ -716,7 +719,7 @@ Public Class PMPageHandlerBreak
                 maAllCurveParams = Nothing
                 BroVAst_Bruchkantenansicht1.madblBreakViewPositions = Nothing
                 ' View geometry is read only once per view. When it was read before,
-                ' tblViewCoordinates stays an empty table.
+                ' tblViewCoordinates still holds its points.
                 If Not mbThisViewInvestigated Then
                     BroVAst_Bruchkantenansicht1.maPointsInView = Nothing
                     tblViewCoordinates = GetPointsFromView(swDrawingView, BroVAst_Bruchkantenansicht1.maPointsInView, BroVAst_Bruchkantenansicht1.mlDataset, swDrawingDoc)

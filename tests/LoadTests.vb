@@ -1,3 +1,4 @@
+Imports System.Windows.Forms
 Imports Microsoft.Win32
 
 Public Class LoadTests
