@@ -306,7 +306,6 @@ Module BroVAst_ModelAnalysis
         Dim CIterator As Object
         '-------------------------------------------------------------------------------------------------------------------------
         Dim EIterator As Integer
-        Dim lDataIndex As Long
         Dim lenContourDataArray As Integer
         Dim lUserProgressBarStatus As Integer
         Dim oSWPart As SolidWorks.Interop.sldworks.PartDoc
@@ -354,10 +353,6 @@ Module BroVAst_ModelAnalysis
                 For EIterator = 0 To 10
                     aAllCurveParams(EIterator, lenContourDataArray) = swCurveParams(EIterator)
                 Next EIterator
-                'fülle die elemente von 8 bis 10 mit 0 sodass ein eindeutiger Wert entsteht für spätere Berechnungen
-                For EIterator = 8 To 10
-                    aAllCurveParams(EIterator, lenContourDataArray) = lDataIndex
-                Next 'elemente aufgefüllt
                 '----------------------------------------------------
                 ' Get Curve info, for now just get circle info
                 '----------------------------------------------------

@@ -364,9 +364,9 @@ Public Class PMPageHandlerBreak
                                 End If
 
                                 ' When the model is investigated, a lightweight view must be
-                                ' resolved. If the dialog's answer is anything other than OK, or
-                                ' the dialog is not shown, the selection is rejected and the
-                                ' stored name is cleared.
+                                ' resolved. If the dialog's answer is anything other than OK, the
+                                ' selection is rejected and the stored name is cleared. When the
+                                ' dialog is not shown, the answer stored last time decides.
                                 If My.Settings.bInvestigateModelInsteadOfDrawingView Then
                                     If swView.IsLightweight Then
                                         If My.Settings.bChangeViewToResolvedModeShowDialog Then
@@ -386,6 +386,8 @@ Public Class PMPageHandlerBreak
                                             End If
                                             My.Settings.Save()
                                             frmInstance = Nothing
+                                        Else
+                                            bOnPropertyManagerPageClosePostBreak = My.Settings.bChangeViewToResolvedMode
                                         End If
                                         If bOnPropertyManagerPageClosePostBreak Then
                                             swView.SetLightweightToResolved()
@@ -714,6 +716,17 @@ Public Class PMPageHandlerBreak
                 maAllCurveParams = New Double(0, 0) {}
                 BroVAst_ModelAnalysis.InvestigateModel(iSwApp, maAllCurveParams, oSettings)
                 BroVAst_ModelAnalysis.EdgeAnalysis(maAllCurveParams, BroVAst_Bruchkantenansicht1.mlDataset)
+                ' The model points are brought into the view, into the same X/Y table that
+                ' GetPointsFromView fills, and kept for the next computation of this view.
+                Dim oMath As SolidWorks.Interop.sldworks.MathUtility = iSwApp.GetMathUtility()
+                Dim oViewPoint As SolidWorks.Interop.sldworks.MathPoint
+                tblViewCoordinates = New DataTable
+                tblViewCoordinates.Columns.Add("X", GetType(Double))
+                tblViewCoordinates.Columns.Add("Y", GetType(Double))
+                For lPoint As Long = 0 To BroVAst_Bruchkantenansicht1.mlDataset - 1
+                    oViewPoint = BroVAst_Tansformation.ModelToViewTranformation(iSwApp, swDrawingView, oMath.CreatePoint(New Double() {BroVAst_Bruchkantenansicht1.madblPoints(0, lPoint), BroVAst_Bruchkantenansicht1.madblPoints(1, lPoint), BroVAst_Bruchkantenansicht1.madblPoints(2, lPoint)}), False)
+                    tblViewCoordinates.Rows.Add(oViewPoint.ArrayData(0), oViewPoint.ArrayData(1))
+                Next
                 mbInvestigated = True
             Else
                 maAllCurveParams = Nothing
