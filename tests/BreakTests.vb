@@ -31,11 +31,26 @@ Public Class BreakTests
     Public Sub OkBreaksAWideViewWithVerticalLinesInItsLongEmptyStretches()
         Dim loaded As New LoadedAddin()
         Dim drawing As DrawingDoc = loaded.Open("shaft.drawing")
-        Assert.Empty(OnBreakPage(loaded, "Front", Sub(page) page.Ok()))
+        Assert.Empty(OnBreakPage(loaded, "Front", Sub(page) page.PickItem(19, 2), Sub(page) page.Ok()))
         Dim view As View = drawing.FindView("Front")
-        Assert.Equal({"2 0.045917 0.206583 1", "2 0.293417 0.454083 1"}, Lines(view))
+        Assert.Equal({"2 0.045917 0.206583 2", "2 0.293417 0.454083 2"}, Lines(view))
         Assert.True(view.IsBroken)
         Assert.Equal(0.005, view.BreakLineGap, 9)
+        Assert.Equal("2 False", LoadedAddin.Settings.shortComboBreakLineStyle_LastSelection & " " & LoadedAddin.Settings.bUseDefaultBreakLineStyle)
+    End Sub
+
+    <Fact>
+    Public Sub AViewSelectedBeforeTheCommandIsTakenIntoThePage()
+        Dim loaded As New LoadedAddin()
+        Dim drawing As DrawingDoc = loaded.Open("views.drawing")
+        drawing.Extension.SelectByID2("Tall", "DRAWINGVIEW", 0, 0, 0, False, 0, Nothing, 0)
+        Assert.True(loaded.Host.ClickMenu("Break"))
+        Dim page As PropertyManagerPage2 = loaded.Host.OpenPage
+        Assert.Equal(1, page.Control(Of PropertyManagerPageSelectionbox)(10).ItemCount)
+        Assert.True(page.Control(Of PropertyManagerPageGroup)(2).Checked)
+        Assert.Equal("", LoadedAddin.Settings.sViewSelectedBeforePMPAlreadyActivated)
+        page.Ok()
+        Assert.Equal({"1 0.0635 0.1865 1"}, Lines(drawing.FindView("Tall")))
     End Sub
 
     <Fact>

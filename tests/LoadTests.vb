@@ -14,7 +14,8 @@ Public Class LoadTests
         Assert.Equal({"Break", "Delete all Breaks", "Options", "About BrokenViewAssistant"}, group.Items.Select(Function(i) i.Name))
         Assert.Equal({0, 1, 2, 3}, loaded.Host.Menus.Select(Function(m) m.DocumentType))
         Assert.All(loaded.Host.Menus, Sub(m) Assert.Equal("BrokenViewAssistant Get Help@&Help|Help", m.Text & "|" & m.Callback))
-        Assert.NotNull(LoadedAddin.GetPrivate(loaded.Addin, "PMPages"))
+        Dim pages As Object = LoadedAddin.GetPrivate(loaded.Addin, "PMPages")
+        Assert.Equal({"Make Breaks in Part or Assembly", "Delete Breaks in Part or Assembly"}, {"oPMPageBreaks", "oPMPageDeleteBreaks"}.Select(Function(name) DirectCast(LoadedAddin.GetPrivate(pages, name), PropertyManagerPage2).Title))
 
         Dim drawing As DrawingDoc = loaded.Open("shaft.drawing")
         Assert.IsType(Of DrawingEventHandler)(loaded.OpenDocs(drawing))
