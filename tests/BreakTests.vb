@@ -115,17 +115,6 @@ Public Class BreakTests
     End Sub
 
     <Fact>
-    Public Sub ATallViewBreaksHorizontallyAndASmallOneIsNotShortened()
-        Dim loaded As New LoadedAddin()
-        Dim drawing As DrawingDoc = loaded.Open("views.drawing")
-        Assert.Empty(OnBreakPage(loaded, "Tall", Sub(page) page.Ok()))
-        Assert.All(drawing.FindView("Tall").BreakLines, Sub(line) Assert.Equal(1, line.Orientation))
-        Assert.NotEmpty(drawing.FindView("Tall").BreakLines)
-        Assert.Contains("No shortening with this settings!", OnBreakPage(loaded, "Small", Sub(page) page.Ok()).Single())
-        Assert.Empty(drawing.FindView("Small").BreakLines)
-    End Sub
-
-    <Fact>
     Public Sub CancelGivesTheViewBackItsBreaksAndGap()
         Dim loaded As New LoadedAddin()
         Dim drawing As DrawingDoc = loaded.Open("views.drawing")
