@@ -132,8 +132,9 @@ Namespace SolidWorks.Interop.sldworks
         End Sub
 
         Public Function GetPolyLinesAndCurvesCount(ByVal CrossHatchOption As Integer, ByRef ArraySize As Integer) As Integer
-            ArraySize = GetPolyLinesAndCurves(CrossHatchOption).Length
-            Return Polylines().Count
+            Dim lines As List(Of Double()()) = Polylines()
+            ArraySize = lines.Sum(Function(l) 9 + 3 * l.Length)
+            Return lines.Count
         End Function
 
         ''' <summary>One record a polyline: type 0, seven header values, the point count at offset
