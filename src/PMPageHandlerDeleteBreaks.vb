@@ -155,8 +155,7 @@ Public Class PMPageHandlerDeleteBreaks
     End Sub
 
     Function OnHelp() As Boolean Implements SolidWorks.Interop.swpublished.PropertyManagerPage2Handler5.OnHelp
-
-
+        ShowHelp(iSwApp)
         Return True
     End Function
 

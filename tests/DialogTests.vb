@@ -73,7 +73,9 @@ Public Class DialogTests
         loaded.Open("shaft.drawing")
         loaded.Host.ClickMenu("Break")
         loaded.Host.OpenPage.PressHelp()
-        Assert.Equal(2, loaded.Host.Messages.Count)
+        loaded.Host.ClickMenu("Delete all Breaks")
+        loaded.Host.OpenPage.PressHelp()
+        Assert.Equal(Enumerable.Repeat("No online-help is available.", 3), loaded.Host.Messages)
     End Sub
 
 End Class
