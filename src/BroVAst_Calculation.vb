@@ -290,6 +290,7 @@ Module BroVAst_ModelAnalysis
         'Variables to transform the points
         Dim valVector As Object
         Dim swMP As SolidWorks.Interop.sldworks.MathPoint
+        Dim swMV As SolidWorks.Interop.sldworks.MathVector
         Dim boolstatus As Boolean
         'Declare Swbodies
         Dim swBody As SolidWorks.Interop.sldworks.Body2
@@ -377,13 +378,20 @@ Module BroVAst_ModelAnalysis
                         'Cast dxyz double into object for math - transform
                         valVector = dXYZ_Pos
                         'Math transform
-                        swMP = oMath.CreatePoint(valVector)
-                        ' MultiplyTransform returns a new point. Its ArrayData is written back
-                        ' into the same three rows.
-                        swMP = swMP.MultiplyTransform(Part2AssyTransform)
-                        ' Cast transformed MathPoint object back into double
+                        If CIterator = 14 Then
+                            ' The axis triple is a direction: it is turned as a vector, not moved.
+                            swMV = oMath.CreateVector(valVector)
+                            valVector = swMV.MultiplyTransform(Part2AssyTransform).ArrayData
+                        Else
+                            swMP = oMath.CreatePoint(valVector)
+                            ' MultiplyTransform returns a new point. Its ArrayData is written back
+                            ' into the same three rows.
+                            swMP = swMP.MultiplyTransform(Part2AssyTransform)
+                            valVector = swMP.ArrayData
+                        End If
+                        ' Cast transformed MathPoint or MathVector data back into double
                         For EIterator = 0 To 2
-                            aAllCurveParams(EIterator + CIterator, lenContourDataArray) = swMP.ArrayData(EIterator)
+                            aAllCurveParams(EIterator + CIterator, lenContourDataArray) = valVector(EIterator)
                         Next EIterator
                     Next
                 End If

@@ -242,6 +242,10 @@ Namespace SolidWorks.Interop.sldworks
             Return New MathPoint(ToDoubles(ArrayData, 3))
         End Function
 
+        Public Function CreateVector(ByVal ArrayData As Object) As Object
+            Return New MathVector(ToDoubles(ArrayData, 3))
+        End Function
+
         Public Function CreateTransform(ByVal ArrayData As Object) As Object
             Return New MathTransform(ToDoubles(ArrayData, 13))
         End Function
@@ -260,8 +264,23 @@ Namespace SolidWorks.Interop.sldworks
 
         ''' <summary>Rotation, then scale, then translation.</summary>
         Public Function MultiplyTransform(ByVal Transform As MathTransform) As MathPoint
-            Dim t As Double() = Transform.ArrayData, p As Double() = ArrayData
-            Return New MathPoint(Enumerable.Range(0, 3).Select(Function(k) (t(3 * k) * p(0) + t(3 * k + 1) * p(1) + t(3 * k + 2) * p(2)) * t(12) + t(9 + k)).ToArray())
+            Dim turned As Double() = New MathVector(ArrayData).MultiplyTransform(Transform).ArrayData
+            Return New MathPoint(Enumerable.Range(0, 3).Select(Function(k) turned(k) + Transform.ArrayData(9 + k)).ToArray())
+        End Function
+    End Class
+
+    ''' <summary>A direction: a transform turns and scales it but does not move it.</summary>
+    Public Class MathVector
+        Public ReadOnly Property ArrayData As Double()
+
+        Public Sub New(ByVal data As Double())
+            ArrayData = data
+        End Sub
+
+        ''' <summary>Rotation, then scale.</summary>
+        Public Function MultiplyTransform(ByVal Transform As MathTransform) As MathVector
+            Dim t As Double() = Transform.ArrayData, v As Double() = ArrayData
+            Return New MathVector(Enumerable.Range(0, 3).Select(Function(k) (t(3 * k) * v(0) + t(3 * k + 1) * v(1) + t(3 * k + 2) * v(2)) * t(12)).ToArray())
         End Function
     End Class
 

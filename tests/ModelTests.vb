@@ -25,8 +25,9 @@ Public Class ModelTests
             End Sub, answer)
     End Function
 
-    Private Function Lines(ByVal viewName As String) As String()
-        Return drawing.FindView(viewName).BreakLines.Select(Function(l) String.Format(Globalization.CultureInfo.InvariantCulture, "{0} {1:0.######} {2:0.######}", l.Orientation, l.GetPosition(0), l.GetPosition(1))).OrderBy(Function(s) s).ToArray()
+    ''' <summary>The view's break lines, sorted, their positions moved by shift.</summary>
+    Private Function Lines(ByVal viewName As String, Optional ByVal shift As Double = 0) As String()
+        Return drawing.FindView(viewName).BreakLines.Select(Function(l) String.Format(Globalization.CultureInfo.InvariantCulture, "{0} {1:0.######} {2:0.######}", l.Orientation, l.GetPosition(0) + shift, l.GetPosition(1) + shift)).OrderBy(Function(s) s).ToArray()
     End Function
 
     <Fact>
@@ -38,6 +39,14 @@ Public Class ModelTests
         Assert.StartsWith("2 0.", between)
         Assert.InRange(CDbl(between.Split(" "c)(1)), 0.01, 0.45)
         Assert.InRange(CDbl(between.Split(" "c)(2)), 0.01, 0.45)
+    End Sub
+
+    <Fact>
+    Public Sub AComponentMovedInXGivesThePartsBreaksMovedByTheOffsetTimesTheScale()
+        Assert.Empty(BreakWithOk("Flat"))
+        Assert.Empty(BreakWithOk("Shifted"))
+        Assert.Equal(4, Lines("Flat").Length)
+        Assert.Equal(Lines("Flat", 0.3 * 0.25), Lines("Shifted"))
     End Sub
 
     <Fact>
