@@ -80,7 +80,7 @@ Public Class PMPageHandlerBreak
         Dim oDrawingView As SolidWorks.Interop.sldworks.View
         swModDoc = iSwApp.ActiveDoc
         swDrawingDoc = swModDoc
-        oDrawingView = moPMPSettings.moDrawingView
+        If Not moPMPSettings Is Nothing Then oDrawingView = moPMPSettings.moDrawingView
         iSwApp.CommandInProgress = True
         If mbOKbeforeClose Then 'Bruchkantenansicht erstellen
             If moPMPSettings.mbBreakViewHorinzontal Or moPMPSettings.mbBreakViewVertical Then
@@ -88,6 +88,8 @@ Public Class PMPageHandlerBreak
                     BreakView(moPMPSettings)
                 End If
             End If
+        ElseIf oDrawingView Is Nothing Then
+            ' Cancelled before a view was taken or previewed: there is nothing to give back.
         ElseIf Not mtblOriginalBreakViews Is Nothing Then 'Bruchkante löschen
             Dim dblViewPosition(1) As Double
             Dim dblViewBoundraries(3) As Double
@@ -912,7 +914,7 @@ Public Class PMPageHandlerBreak
     ''' investigation next time.
     ''' </summary>
     Sub DeleteObjects()
-        moPMPSettings.moDrawingView = Nothing
+        If Not moPMPSettings Is Nothing Then moPMPSettings.moDrawingView = Nothing
         moPMPSettings = Nothing
         moView = Nothing
         maAllCurveParams = Nothing

@@ -130,6 +130,16 @@ Public Class BreakTests
     End Sub
 
     <Fact>
+    Public Sub CancelWithNoViewSelectedClosesThePage()
+        Dim loaded As New LoadedAddin()
+        loaded.Open("views.drawing")
+        Assert.True(loaded.Host.ClickMenu("Break"))
+        loaded.Host.OpenPage.PressButton(11)
+        loaded.Host.OpenPage.Cancel()
+        Assert.Null(loaded.Host.OpenPage)
+    End Sub
+
+    <Fact>
     Public Sub ReCalcShowsTheResultAndOkKeepsIt()
         Dim loaded As New LoadedAddin()
         Dim drawing As DrawingDoc = loaded.Open("shaft.drawing")
