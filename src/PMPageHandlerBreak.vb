@@ -465,7 +465,8 @@ Public Class PMPageHandlerBreak
                                 End If
 
                                 ' Reselecting the last broken view reuses its investigation. For
-                                ' any other view, the saved originals are dropped.
+                                ' any other view, the saved originals are dropped, so that the
+                                ' next preview saves this view's own, and it has no preview yet.
                                 If swView.Name = My.Settings.sLastViewName Then
                                     mbInvestigated = True
                                     mbThisViewInvestigated = True
@@ -473,6 +474,8 @@ Public Class PMPageHandlerBreak
                                     mbInvestigated = False
                                     mbThisViewInvestigated = False
                                     mtblOriginalBreakViews = Nothing
+                                    mbOriginalBreakLinesSaved = False
+                                    BroVAst_Bruchkantenansicht1.mbRefresh = False
                                 End If
                                 moView = swView
 

@@ -140,6 +140,19 @@ Public Class BreakTests
     End Sub
 
     <Fact>
+    Public Sub CancelAfterSwitchingToAnotherViewGivesThatViewBackItsBreaksAndGap()
+        Dim loaded As New LoadedAddin()
+        Dim second As View = loaded.Open("views.drawing").FindView("Second")
+        Dim before As String() = Lines(second)
+        Dim gap As Double = second.BreakLineGap
+        OnBreakPage(loaded, "Broken", Sub(page) page.PressButton(11), Sub(page) page.SelectView("Second"), Sub(page) page.Cancel())
+        Assert.Equal(before, Lines(second))
+        OnBreakPage(loaded, "Broken", Sub(page) page.PressButton(11), Sub(page) page.SelectView("Second"), Sub(page) page.PressButton(11), Sub(page) page.Cancel())
+        Assert.Equal(before, Lines(second))
+        Assert.Equal(gap, second.BreakLineGap, 9)
+    End Sub
+
+    <Fact>
     Public Sub ReCalcShowsTheResultAndOkKeepsIt()
         Dim loaded As New LoadedAddin()
         Dim drawing As DrawingDoc = loaded.Open("shaft.drawing")
