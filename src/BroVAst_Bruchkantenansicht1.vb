@@ -707,7 +707,7 @@ Module BroVAst_Bruchkantenansicht1
 
                 End If
 
-                oBreakLineReturn = oView.InsertBreak(CLng(tblBreakViews.Rows(iRow).Item(2)), tblBreakViews.Rows(iRow).Item(0) - dPosOff, tblBreakViews.Rows(iRow).Item(1) - dPosOff, CLng(tblBreakViews.Rows(iRow).Item(3)))
+                oBreakLineReturn = oView.InsertBreak(CLng(tblBreakViews.Rows(iRow).Item(3)), tblBreakViews.Rows(iRow).Item(0) - dPosOff, tblBreakViews.Rows(iRow).Item(1) - dPosOff, CLng(tblBreakViews.Rows(iRow).Item(2)))
 
                 If oBreakLineReturn Is Nothing Then
                     MsgBox(My.Resources.LanguageRes.Msg_Error_Make_BreakLine)

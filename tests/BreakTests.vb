@@ -92,6 +92,16 @@ Public Class BreakTests
     End Sub
 
     <Fact>
+    Public Sub PrepareBreakViewOriginalInsertsTheStoredBreaksWithTheirOrientationAndStyle()
+        Dim loaded As New LoadedAddin()
+        Dim view As View = loaded.Open("views.drawing").FindView("Wide")
+        Dim settings As New PMPSettings()
+        settings.init(view, 51, 50, 2, 2, True, False, 5, False, 0)
+        BroVAst_Bruchkantenansicht1.PrepareBreakViewOriginal(loaded.Host.ActiveDoc, settings, loaded.Host, Table({0.05, 0.1, 3, 2}), view.Position, view.GetOutline())
+        Assert.Equal({"2 0.05 0.1 3"}, Lines(view))
+    End Sub
+
+    <Fact>
     Public Sub DeleteBreakLinesFromTableKeepsTheOtherOrientationOnACopy()
         Dim handler As New PMPageHandlerBreak()
         Dim original As DataTable = Table({0.1, 0.2, 1, 1}, {0.3, 0.4, 1, 2}, {0.5, 0.6, 1, 1})
