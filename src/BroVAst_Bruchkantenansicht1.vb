@@ -139,12 +139,13 @@ Module BroVAst_Bruchkantenansicht1
         oSWApp.CommandInProgress = True
         oDrawing.UnBreakView()
 
+        lBreakLineCount = oView.GetBreakLineCount(0)
+
         If bShowProgressbar = True Then
             bReturnProgressBar = oSWApp.GetUserProgressBar(swProgressBar)
             swProgressBar.Start(0, lBreakLineCount, "Deletion of break lines.")
         End If
 
-        lBreakLineCount = oView.GetBreakLineCount(0)
         iCount = 0
 
         If lBreakLineCount > 0 Then
@@ -210,6 +211,8 @@ Module BroVAst_Bruchkantenansicht1
 
                 If bStatus = False Then
                     MsgBox(My.Resources.LanguageRes.Msg_Error_Delete_BreakLine)
+                    If bShowProgressbar = True Then swProgressBar.End()
+                    oSWApp.CommandInProgress = False
                     Return False
                 End If
 
@@ -431,6 +434,7 @@ Module BroVAst_Bruchkantenansicht1
             Else
 
                 MsgBox(My.Resources.LanguageRes.Msg_No_shortening_with_this_settings)
+                swProgressBar.End()
                 Exit Sub
             End If
 
