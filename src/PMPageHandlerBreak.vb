@@ -136,7 +136,7 @@ Public Class PMPageHandlerBreak
         swModDoc = iSwApp.ActiveDoc
         swSelMgr = swModDoc.SelectionManager
         ' Clears the selections made by SelectByID2 before the command flag is released.
-        For i = 0 To swSelMgr.GetSelectedObjectCount2(-1)
+        For i = swSelMgr.GetSelectedObjectCount2(-1) To 1 Step -1
             swSelMgr.DeSelect2(i, -1)
         Next
         iSwApp.CommandInProgress = False
@@ -360,7 +360,7 @@ Public Class PMPageHandlerBreak
                                 If Not mbPMPAlreadyActivated Then
                                     My.Settings.sViewSelectedBeforePMPAlreadyActivated = swView.GetName2
                                     My.Settings.Save()
-                                    For i = 1 To swSelMgr.GetSelectedObjectCount2(-1)
+                                    For i = swSelMgr.GetSelectedObjectCount2(-1) To 1 Step -1
                                         swSelMgr.DeSelect2(i, -1)
                                     Next
                                 End If
@@ -398,7 +398,7 @@ Public Class PMPageHandlerBreak
                                             OnSubmitSelection = False
                                             My.Settings.sViewSelectedBeforePMPAlreadyActivated = ""
                                             My.Settings.Save()
-                                            For i = 1 To swSelMgr.GetSelectedObjectCount2(-1)
+                                            For i = swSelMgr.GetSelectedObjectCount2(-1) To 1 Step -1
                                                 swSelMgr.DeSelect2(i, -1)
                                             Next
                                             Exit Function
@@ -987,7 +987,7 @@ Public Class PMPageHandlerBreak
         End If
 
         lObjectCount = oView.GetPolyLinesAndCurvesCount(shortCrossHatches, lArraySize)
-        aPolyLinesAndCurves = oView.GetPolyLinesAndCurves(0)
+        aPolyLinesAndCurves = oView.GetPolyLinesAndCurves(shortCrossHatches)
 
         If bAnalyzeWithHidden Then
             oView.SetDisplayTangentEdges2(iTangentEdges)
