@@ -157,19 +157,19 @@ Public Class PMPageHandlerBreak
 
         ' Array indexes match the control IDs handled in the callbacks: 1/2 groups, 10 selection
         ' box, 11 refresh, 12-15 sliders, 19 combo, 20 checkbox, 22 gap number box.
-        PMPSliderViewFactorVert = moSettingObjects(12)
-        PMPsliderGapVert = moSettingObjects(14)
-        PMPSliderViewFactorHor = moSettingObjects(13)
-        PMPsliderGapHor = moSettingObjects(15)
-        PMPNumberBoxBreakLineGap = moSettingObjects(22)
-        PMPCheckboxUseDefaultBreakLineStyle = moSettingObjects(20)
-        PMPComboBreakLineStyle = moSettingObjects(19)
-        PMPcmdRefresh = moSettingObjects(11)
-        PMPgroupSelection = moSettingObjects(0)
-        PMPGroupVertical = moSettingObjects(1)
-        PMPGroupHorizontal = moSettingObjects(2)
-        PMPGroupOptions = moSettingObjects(3)
-        PMPGroupPreview = moSettingObjects(4)
+        PMPSliderViewFactorVert = moSettingObjects(PMPsliderViewFactorVertID)
+        PMPsliderGapVert = moSettingObjects(PMPsliderGapVertID)
+        PMPSliderViewFactorHor = moSettingObjects(PMPsliderViewFactorHorID)
+        PMPsliderGapHor = moSettingObjects(PMPsliderGapHorID)
+        PMPNumberBoxBreakLineGap = moSettingObjects(PMPNumberBoxBreakLineGapID)
+        PMPCheckboxUseDefaultBreakLineStyle = moSettingObjects(PMPCheckboxUseDefaultBreakLineStyleID)
+        PMPComboBreakLineStyle = moSettingObjects(PMPComboBreakLineStyleID)
+        PMPcmdRefresh = moSettingObjects(PMPcmdRefreshID)
+        PMPgroupSelection = moSettingObjects(PMPGroupSelectionID)
+        PMPGroupVertical = moSettingObjects(PMPGroupVerticalID)
+        PMPGroupHorizontal = moSettingObjects(PMPGroupHorizontalID)
+        PMPGroupOptions = moSettingObjects(PMPGroupOptionsID)
+        PMPGroupPreview = moSettingObjects(PMPGroupPreviewID)
 
         With My.Settings
             PMPSliderViewFactorVert.Position = .iSliderViewFactorVert_Position
@@ -205,7 +205,7 @@ Public Class PMPageHandlerBreak
 
     Public Sub OnCheckboxCheck(ByVal id As Integer, ByVal status As Boolean) Implements SolidWorks.Interop.swpublished.PropertyManagerPage2Handler5.OnCheckboxCheck
         Select Case id
-            Case 20
+            Case PMPCheckboxUseDefaultBreakLineStyleID
                 mbSettingsChanged = True
                 If PMPCheckboxUseDefaultBreakLineStyle.Checked Then
                     PMPComboBreakLineStyle.CurrentSelection = My.Settings.shortDefaultBreakLineStyle
@@ -235,7 +235,7 @@ Public Class PMPageHandlerBreak
 #Region "Buttondrücke"
     Public Sub OnButtonPress(ByVal id As Integer) Implements SolidWorks.Interop.swpublished.PropertyManagerPage2Handler5.OnButtonPress
         Select Case id
-            Case 11
+            Case PMPcmdRefreshID
                 ' mbRefresh tells AfterClose that preview breaks may exist even when no originals
                 ' were kept.
                 BroVAst_Bruchkantenansicht1.mbRefresh = True
@@ -289,7 +289,7 @@ Public Class PMPageHandlerBreak
 
     Public Sub OnComboboxSelectionChanged(ByVal id As Integer, ByVal item As Integer) Implements SolidWorks.Interop.swpublished.PropertyManagerPage2Handler5.OnComboboxSelectionChanged
         Select Case id
-            Case 19
+            Case PMPComboBreakLineStyleID
                 mbSettingsChanged = True
                 ' Choosing a style by hand unticks the default-style checkbox.
                 PMPCheckboxUseDefaultBreakLineStyle.Checked = False
@@ -298,9 +298,9 @@ Public Class PMPageHandlerBreak
 
     Public Sub OnGroupCheck(ByVal id As Integer, ByVal status As Boolean) Implements SolidWorks.Interop.swpublished.PropertyManagerPage2Handler5.OnGroupCheck
         Select Case id
-            Case 1
+            Case PMPGroupVerticalID
                 mbSettingsChanged = True
-            Case 2
+            Case PMPGroupHorizontalID
                 mbSettingsChanged = True
         End Select
     End Sub
@@ -323,7 +323,7 @@ Public Class PMPageHandlerBreak
     ''' </summary>
     Public Function OnSubmitSelection(ByVal Id As Integer, ByVal Selection As Object, ByVal SelType As Integer, ByRef ItemText As String) As Boolean Implements SolidWorks.Interop.swpublished.PropertyManagerPage2Handler5.OnSubmitSelection
         Select Case Id
-            Case 10
+            Case PMPBreakSelectionID
                 Dim swModDoc As SolidWorks.Interop.sldworks.ModelDoc2
                 Dim swSelMgr As SolidWorks.Interop.sldworks.SelectionMgr
                 Dim swDrawingDoc As SolidWorks.Interop.sldworks.DrawingDoc
@@ -426,8 +426,8 @@ Public Class PMPageHandlerBreak
                                 ' Nothing before the first activation.
                                 Dim PMPGroupVertical, PMPGroupHorizontal As SolidWorks.Interop.sldworks.PropertyManagerPageGroup
 
-                                PMPGroupVertical = moSettingObjects(1)
-                                PMPGroupHorizontal = moSettingObjects(2)
+                                PMPGroupVertical = moSettingObjects(PMPGroupVerticalID)
+                                PMPGroupHorizontal = moSettingObjects(PMPGroupHorizontalID)
                                 Dim iViewRatio As Integer = My.Settings.dblViewRatio
 
                                 Try
@@ -515,7 +515,7 @@ Public Class PMPageHandlerBreak
 
     Public Sub OnNumberboxChanged(ByVal id As Integer, ByVal val As Double) Implements SolidWorks.Interop.swpublished.PropertyManagerPage2Handler5.OnNumberboxChanged
         Select Case id
-            Case 22
+            Case PMPNumberBoxBreakLineGapID
                 ' Negative gaps are set back to 0.
                 If val < 0 Then
                     PMPNumberBoxBreakLineGap.Value = 0
@@ -541,15 +541,15 @@ Public Class PMPageHandlerBreak
     End Sub
 
     Public Sub OnSelectionboxListChanged(ByVal id As Integer, ByVal item As Integer) Implements SolidWorks.Interop.swpublished.PropertyManagerPage2Handler5.OnSelectionboxListChanged
-        If id = 10 Then
+        If id = PMPBreakSelectionID Then
             ' When item is 0, both groups are unchecked, the view is released and the initial
             ' message is shown again.
             If item = 0 Then
                 Dim PMPGroupVertical, PMPGroupHorizontal As SolidWorks.Interop.sldworks.PropertyManagerPageGroup
 
-                PMPGroupVertical = moSettingObjects(1)
+                PMPGroupVertical = moSettingObjects(PMPGroupVerticalID)
                 PMPGroupVertical.Checked = False
-                PMPGroupHorizontal = moSettingObjects(2)
+                PMPGroupHorizontal = moSettingObjects(PMPGroupHorizontalID)
                 PMPGroupHorizontal.Checked = False
                 moView = Nothing
                 Dim bRet As Boolean
@@ -571,14 +571,14 @@ Public Class PMPageHandlerBreak
 
     Public Sub OnSliderPositionChanged(ByVal Id As Integer, ByVal Value As Double) Implements SolidWorks.Interop.swpublished.PropertyManagerPage2Handler5.OnSliderPositionChanged
         Select Case Id
-            Case 12
+            Case PMPsliderViewFactorVertID
                 ' Any of the four sliders marks the settings as changed.
                 mbSettingsChanged = True
-            Case 14
+            Case PMPsliderGapVertID
                 mbSettingsChanged = True
-            Case 13
+            Case PMPsliderViewFactorHorID
                 mbSettingsChanged = True
-            Case 15
+            Case PMPsliderGapHorID
                 mbSettingsChanged = True
         End Select
     End Sub
@@ -586,13 +586,13 @@ Public Class PMPageHandlerBreak
 
     Public Sub OnSliderTrackingCompleted(ByVal Id As Integer, ByVal Value As Double) Implements SolidWorks.Interop.swpublished.PropertyManagerPage2Handler5.OnSliderTrackingCompleted
         Select Case Id
-            Case 12
+            Case PMPsliderViewFactorVertID
                 mbSettingsChanged = True
-            Case 14
+            Case PMPsliderGapVertID
                 mbSettingsChanged = True
-            Case 13
+            Case PMPsliderViewFactorHorID
                 mbSettingsChanged = True
-            Case 15
+            Case PMPsliderGapHorID
                 mbSettingsChanged = True
         End Select
     End Sub
@@ -616,7 +616,7 @@ Public Class PMPageHandlerBreak
         GetSettings = New PMPSettings
         Dim swDoc As SolidWorks.Interop.sldworks.ModelDoc2
         swDoc = iSwApp.ActiveDoc
-        PMPselection1 = moSettingObjects(10)
+        PMPselection1 = moSettingObjects(PMPBreakSelectionID)
         If PMPselection1.ItemCount = 1 Then
             swSelMgr = swDoc.SelectionManager
             iSelect = swSelMgr.GetSelectedObjectType3(1, -1)

@@ -95,9 +95,9 @@ Public Class PMPageHandlerDeleteBreaks
 
         Select Case id
 
-            Case 20
-            Case 1
-            Case 2
+            Case PMPCheckboxUseDefaultBreakLineStyleID
+            Case PMPGroupVerticalID
+            Case PMPGroupHorizontalID
         End Select
 
     End Sub
@@ -135,7 +135,7 @@ Public Class PMPageHandlerDeleteBreaks
 
         Select Case id
 
-            Case 11
+            Case PMPcmdRefreshID
 
 
             Case Else
@@ -171,7 +171,7 @@ Public Class PMPageHandlerDeleteBreaks
     Function OnSubmitSelection(ByVal Id As Integer, ByVal Selection As Object, ByVal SelType As Integer, ByRef ItemText As String) As Boolean Implements SolidWorks.Interop.swpublished.PropertyManagerPage2Handler5.OnSubmitSelection
         Const swSelDRAWINGVIEWS As Integer = 12
 
-        If Id = 30 Then
+        If Id = PMPDelBreaksSelectionID Then
 
             Select Case SelType
 

@@ -45,7 +45,7 @@ Public Class UserPMPages
     ''' only the groups, selection box, sliders, number box, checkbox, combobox and button are
     ''' stored.
     ''' </summary>
-    Dim moSettings(22) As Object
+    Dim moSettings(PMPBreakLastID) As Object
 #End Region
 #Region "PMP Controls for Breaks Delete"
     Dim PMPDeleteBreaksGroupSelection As PropertyManagerPageGroup
@@ -149,30 +149,30 @@ Public Class UserPMPages
 
         'Add the groups GROUP 1 = Breaks
         AddControlOptions = 12
-        PMPBreakGroupSelection = oPMPageBreaks.AddGroupBox(0, My.Resources.LanguageRes.PMPBreak_GroupSelection_Caption, AddControlOptions)
+        PMPBreakGroupSelection = oPMPageBreaks.AddGroupBox(PMPGroupSelectionID, My.Resources.LanguageRes.PMPBreak_GroupSelection_Caption, AddControlOptions)
 
         AddControlOptions = 5
-        PMPBreakGroupVertical = oPMPageBreaks.AddGroupBox(1, My.Resources.LanguageRes.PMPBreak_GroupVertical_Caption, AddControlOptions)
+        PMPBreakGroupVertical = oPMPageBreaks.AddGroupBox(PMPGroupVerticalID, My.Resources.LanguageRes.PMPBreak_GroupVertical_Caption, AddControlOptions)
         ' Both direction groups start unchecked. ShowPMPBreaks re-checks them from the handler's
         ' remembered state.
         PMPBreakGroupVertical.Checked = False
 
         AddControlOptions = 5
-        PMPBreakGroupHorizontal = oPMPageBreaks.AddGroupBox(2, My.Resources.LanguageRes.PMPBreak_GroupHorizontal_Caption, AddControlOptions)
+        PMPBreakGroupHorizontal = oPMPageBreaks.AddGroupBox(PMPGroupHorizontalID, My.Resources.LanguageRes.PMPBreak_GroupHorizontal_Caption, AddControlOptions)
         PMPBreakGroupHorizontal.Checked = False
 
         AddControlOptions = 12
-        PMPBreakGroupOptions = oPMPageBreaks.AddGroupBox(3, My.Resources.LanguageRes.PMPBreak_GroupOptions_Caption, AddControlOptions)
+        PMPBreakGroupOptions = oPMPageBreaks.AddGroupBox(PMPGroupOptionsID, My.Resources.LanguageRes.PMPBreak_GroupOptions_Caption, AddControlOptions)
 
         AddControlOptions = 12
-        PMPBreakGroupPreview = oPMPageBreaks.AddGroupBox(4, My.Resources.LanguageRes.PMPBreak_GroupPreview_Caption, AddControlOptions)
+        PMPBreakGroupPreview = oPMPageBreaks.AddGroupBox(PMPGroupPreviewID, My.Resources.LanguageRes.PMPBreak_GroupPreview_Caption, AddControlOptions)
 
 
         'Selection box
         ctrlID = swControlType_e.swControlType_Selectionbox
         LeftAlign = 1
         AddControlOptions = 3
-        PMPBreakSelection = PMPBreakGroupSelection.AddControl(10, ctrlID, My.Resources.LanguageRes.PMPBreak_SelectionBox_Caption, LeftAlign, AddControlOptions, My.Resources.LanguageRes.PMPBreak_SelectionBox_Hint)
+        PMPBreakSelection = PMPBreakGroupSelection.AddControl(PMPBreakSelectionID, ctrlID, My.Resources.LanguageRes.PMPBreak_SelectionBox_Caption, LeftAlign, AddControlOptions, My.Resources.LanguageRes.PMPBreak_SelectionBox_Hint)
         If Not PMPBreakSelection Is Nothing Then
             SelOptions = New Integer() {swSelectType_e.swSelDRAWINGVIEWS}
             PMPBreakSelection.Height = 15
@@ -191,13 +191,13 @@ Public Class UserPMPages
         ctrlID = swControlType_e.swControlType_Label
         LeftAlign = 1
         AddControlOptions = 7
-        PMPLabelViewFactorVert = PMPBreakGroupVertical.AddControl(16, ctrlID, My.Resources.LanguageRes.PMPBreak_Label_ViewFactorVert_Caption, LeftAlign, AddControlOptions, My.Resources.LanguageRes.PMPBreak_Label_ViewFactorVert_Hint)
+        PMPLabelViewFactorVert = PMPBreakGroupVertical.AddControl(PMPLabelViewFactorID, ctrlID, My.Resources.LanguageRes.PMPBreak_Label_ViewFactorVert_Caption, LeftAlign, AddControlOptions, My.Resources.LanguageRes.PMPBreak_Label_ViewFactorVert_Hint)
 
         'Slider for VIEW FACTOR
         ctrlID = swControlType_e.swControlType_Slider
         LeftAlign = 1
         AddControlOptions = 3
-        PMPSliderViewFactorVert = PMPBreakGroupVertical.AddControl(12, ctrlID, My.Resources.LanguageRes.PMPBreak_Slider_ViewFactorVert_Caption, LeftAlign, AddControlOptions, My.Resources.LanguageRes.PMPBreak_Slider_ViewFactorVert_Hint)
+        PMPSliderViewFactorVert = PMPBreakGroupVertical.AddControl(PMPsliderViewFactorVertID, ctrlID, My.Resources.LanguageRes.PMPBreak_Slider_ViewFactorVert_Caption, LeftAlign, AddControlOptions, My.Resources.LanguageRes.PMPBreak_Slider_ViewFactorVert_Hint)
         If Not PMPSliderViewFactorVert Is Nothing Then
             ' The lower bound is 1, so the view factor slider can never reach 0.
             PMPSliderViewFactorVert.SetRange(1, 100)
@@ -212,13 +212,13 @@ Public Class UserPMPages
         ctrlID = swControlType_e.swControlType_Label
         LeftAlign = 1
         AddControlOptions = 7
-        PMPLabelGapVert = PMPBreakGroupVertical.AddControl(17, ctrlID, My.Resources.LanguageRes.PMPBreak_Label_Gap_Vert_Caption, LeftAlign, AddControlOptions, My.Resources.LanguageRes.PMPBreak_Label_Gap_Vert_Hint)
+        PMPLabelGapVert = PMPBreakGroupVertical.AddControl(PMPLabelGapVertID, ctrlID, My.Resources.LanguageRes.PMPBreak_Label_Gap_Vert_Caption, LeftAlign, AddControlOptions, My.Resources.LanguageRes.PMPBreak_Label_Gap_Vert_Hint)
 
         'Slider for GAP
         ctrlID = swControlType_e.swControlType_Slider
         LeftAlign = 1
         AddControlOptions = 3
-        PMPSliderGapVert = PMPBreakGroupVertical.AddControl(14, ctrlID, My.Resources.LanguageRes.PMPBreak_Slider_Gap_Hor_Caption, LeftAlign, AddControlOptions, My.Resources.LanguageRes.PMPBreak_Slider_Gap_Hor_Hint)
+        PMPSliderGapVert = PMPBreakGroupVertical.AddControl(PMPsliderGapVertID, ctrlID, My.Resources.LanguageRes.PMPBreak_Slider_Gap_Hor_Caption, LeftAlign, AddControlOptions, My.Resources.LanguageRes.PMPBreak_Slider_Gap_Hor_Hint)
         If Not PMPSliderViewFactorVert Is Nothing Then
             ' The gap range comes from user settings rather than fixed values, and the vertical
             ' and horizontal gap sliders share it.
@@ -235,13 +235,13 @@ Public Class UserPMPages
         ctrlID = swControlType_e.swControlType_Label
         LeftAlign = 1
         AddControlOptions = 7
-        PMPLabelViewFactorHor = PMPBreakGroupHorizontal.AddControl(16, ctrlID, My.Resources.LanguageRes.PMPBreak_Label_ViewFactorHor_Caption, LeftAlign, AddControlOptions, My.Resources.LanguageRes.PMPBreak_Label_ViewFactorHor_Hint)
+        PMPLabelViewFactorHor = PMPBreakGroupHorizontal.AddControl(PMPLabelViewFactorID, ctrlID, My.Resources.LanguageRes.PMPBreak_Label_ViewFactorHor_Caption, LeftAlign, AddControlOptions, My.Resources.LanguageRes.PMPBreak_Label_ViewFactorHor_Hint)
 
         'Slider for VIEW FACTOR
         ctrlID = swControlType_e.swControlType_Slider
         LeftAlign = 1
         AddControlOptions = 3
-        PMPSliderViewFactorHor = PMPBreakGroupHorizontal.AddControl(13, ctrlID, My.Resources.LanguageRes.PMPBreak_Slider_ViewFactorHor_Caption, LeftAlign, AddControlOptions, My.Resources.LanguageRes.PMPBreak_Slider_ViewFactorHor_Hint)
+        PMPSliderViewFactorHor = PMPBreakGroupHorizontal.AddControl(PMPsliderViewFactorHorID, ctrlID, My.Resources.LanguageRes.PMPBreak_Slider_ViewFactorHor_Caption, LeftAlign, AddControlOptions, My.Resources.LanguageRes.PMPBreak_Slider_ViewFactorHor_Hint)
         If Not PMPSliderViewFactorHor Is Nothing Then
             ' The horizontal view factor has the same 1 to 100 range as the vertical one.
             PMPSliderViewFactorHor.SetRange(1, 100)
@@ -255,13 +255,13 @@ Public Class UserPMPages
         ctrlID = swControlType_e.swControlType_Label
         LeftAlign = 1
         AddControlOptions = 7
-        PMPLabelGapHor = PMPBreakGroupHorizontal.AddControl(18, ctrlID, My.Resources.LanguageRes.PMPBreak_Label_Gap_Hor_Caption, LeftAlign, AddControlOptions, My.Resources.LanguageRes.PMPBreak_Label_Gap_Hor_Hint)
+        PMPLabelGapHor = PMPBreakGroupHorizontal.AddControl(PMPLabelGapHorID, ctrlID, My.Resources.LanguageRes.PMPBreak_Label_Gap_Hor_Caption, LeftAlign, AddControlOptions, My.Resources.LanguageRes.PMPBreak_Label_Gap_Hor_Hint)
 
         'Slider for GAP
         ctrlID = swControlType_e.swControlType_Slider
         LeftAlign = 1
         AddControlOptions = 3
-        PMPSliderGapHor = PMPBreakGroupHorizontal.AddControl(15, ctrlID, My.Resources.LanguageRes.PMPBreak_Slider_Gap_Hor_Caption, LeftAlign, AddControlOptions, My.Resources.LanguageRes.PMPBreak_Slider_Gap_Hor_Hint)
+        PMPSliderGapHor = PMPBreakGroupHorizontal.AddControl(PMPsliderGapHorID, ctrlID, My.Resources.LanguageRes.PMPBreak_Slider_Gap_Hor_Caption, LeftAlign, AddControlOptions, My.Resources.LanguageRes.PMPBreak_Slider_Gap_Hor_Hint)
         If Not PMPSliderGapHor Is Nothing Then
             PMPSliderGapHor.SetRange(My.Settings.iSliderGap_RangeMin, My.Settings.iSliderGap_RangeMaxInPercent_x_2)
             PMPSliderGapHor.Position = My.Settings.iSliderGapHor_Position
@@ -276,13 +276,13 @@ Public Class UserPMPages
         ctrlID = swControlType_e.swControlType_Label
         LeftAlign = 1
         AddControlOptions = 7
-        PMPLabelBreakLineGap = PMPBreakGroupOptions.AddControl(21, ctrlID, My.Resources.LanguageRes.PMPBreak_LabelBreakLineGap_Caption, LeftAlign, AddControlOptions, My.Resources.LanguageRes.PMPBreak_LabelBreakLineGap_Hint)
+        PMPLabelBreakLineGap = PMPBreakGroupOptions.AddControl(PMPLabelBreakLineGapID, ctrlID, My.Resources.LanguageRes.PMPBreak_LabelBreakLineGap_Caption, LeftAlign, AddControlOptions, My.Resources.LanguageRes.PMPBreak_LabelBreakLineGap_Hint)
 
         'Number box for break line gap
         ctrlID = swControlType_e.swControlType_Numberbox
         LeftAlign = 1
         AddControlOptions = 3
-        PMPNumberBoxBreakLineGap = PMPBreakGroupOptions.AddControl(22, ctrlID, My.Resources.LanguageRes.PMPBreak_NumberBoxBreakLineGap_Caption, LeftAlign, AddControlOptions, My.Resources.LanguageRes.PMPBreak_NumberBoxBreakLineGap_Hint)
+        PMPNumberBoxBreakLineGap = PMPBreakGroupOptions.AddControl(PMPNumberBoxBreakLineGapID, ctrlID, My.Resources.LanguageRes.PMPBreak_NumberBoxBreakLineGap_Caption, LeftAlign, AddControlOptions, My.Resources.LanguageRes.PMPBreak_NumberBoxBreakLineGap_Hint)
         If Not PMPNumberBoxBreakLineGap Is Nothing Then
             ' The user preference value is scaled by 1000 before it is passed on. For example, a
             ' stored 0.01 becomes 10. The range is 0.0 to 100.0, with both ends allowed.
@@ -294,7 +294,7 @@ Public Class UserPMPages
         ctrlID = swControlType_e.swControlType_Checkbox
         LeftAlign = 1
         AddControlOptions = 3
-        PMPCheckboxBreakLineStyle = PMPBreakGroupOptions.AddControl(20, ctrlID, My.Resources.LanguageRes.PMPBreak_CheckboxBreakLineStyle_Caption, LeftAlign, AddControlOptions, My.Resources.LanguageRes.PMPBreak_CheckboxBreakLineStyle_Hint)
+        PMPCheckboxBreakLineStyle = PMPBreakGroupOptions.AddControl(PMPCheckboxUseDefaultBreakLineStyleID, ctrlID, My.Resources.LanguageRes.PMPBreak_CheckboxBreakLineStyle_Caption, LeftAlign, AddControlOptions, My.Resources.LanguageRes.PMPBreak_CheckboxBreakLineStyle_Hint)
         If Not PMPCheckboxBreakLineStyle Is Nothing Then
             PMPCheckboxBreakLineStyle.Checked = My.Settings.bUseDefaultBreakLineStyle
         End If
@@ -303,7 +303,7 @@ Public Class UserPMPages
         ctrlID = swControlType_e.swControlType_Combobox
         LeftAlign = 1
         AddControlOptions = 3
-        PMPComboBreakLineStyle = PMPBreakGroupOptions.AddControl(19, ctrlID, My.Resources.LanguageRes.PMPBreak_List_BreakLineStyle_Caption, LeftAlign, AddControlOptions, My.Resources.LanguageRes.PMPBreak_List_BreakLineStyle_Hint)
+        PMPComboBreakLineStyle = PMPBreakGroupOptions.AddControl(PMPComboBreakLineStyleID, ctrlID, My.Resources.LanguageRes.PMPBreak_List_BreakLineStyle_Caption, LeftAlign, AddControlOptions, My.Resources.LanguageRes.PMPBreak_List_BreakLineStyle_Hint)
         If Not PMPComboBreakLineStyle Is Nothing Then
             ' The order of these four items defines the index stored in the last-selection
             ' setting. Reordering them changes which style a saved value selects.
@@ -319,28 +319,28 @@ Public Class UserPMPages
         ctrlID = swControlType_e.swControlType_Button
         LeftAlign = 1
         AddControlOptions = 3
-        PMPcmdRefresh = PMPBreakGroupPreview.AddControl(11, ctrlID, My.Resources.LanguageRes.PMPBreak_cmdRefresh_Caption, LeftAlign, AddControlOptions, My.Resources.LanguageRes.PMPBreak_cmdRefresh_Hint)
+        PMPcmdRefresh = PMPBreakGroupPreview.AddControl(PMPcmdRefreshID, ctrlID, My.Resources.LanguageRes.PMPBreak_cmdRefresh_Caption, LeftAlign, AddControlOptions, My.Resources.LanguageRes.PMPBreak_cmdRefresh_Hint)
 
         ' Store each control at the index of its own ID. A control whose ID changes must move to
         ' the matching slot here as well.
-        moSettings(0) = PMPBreakGroupSelection
-        moSettings(1) = PMPBreakGroupVertical
-        moSettings(2) = PMPBreakGroupHorizontal
-        moSettings(3) = PMPBreakGroupOptions
-        moSettings(4) = PMPBreakGroupPreview
+        moSettings(PMPGroupSelectionID) = PMPBreakGroupSelection
+        moSettings(PMPGroupVerticalID) = PMPBreakGroupVertical
+        moSettings(PMPGroupHorizontalID) = PMPBreakGroupHorizontal
+        moSettings(PMPGroupOptionsID) = PMPBreakGroupOptions
+        moSettings(PMPGroupPreviewID) = PMPBreakGroupPreview
 
-        moSettings(10) = PMPBreakSelection
+        moSettings(PMPBreakSelectionID) = PMPBreakSelection
 
-        moSettings(12) = PMPSliderViewFactorVert
-        moSettings(14) = PMPSliderGapVert
-        moSettings(13) = PMPSliderViewFactorHor
-        moSettings(15) = PMPSliderGapHor
+        moSettings(PMPsliderViewFactorVertID) = PMPSliderViewFactorVert
+        moSettings(PMPsliderGapVertID) = PMPSliderGapVert
+        moSettings(PMPsliderViewFactorHorID) = PMPSliderViewFactorHor
+        moSettings(PMPsliderGapHorID) = PMPSliderGapHor
 
-        moSettings(22) = PMPNumberBoxBreakLineGap
-        moSettings(20) = PMPCheckboxBreakLineStyle
-        moSettings(19) = PMPComboBreakLineStyle
+        moSettings(PMPNumberBoxBreakLineGapID) = PMPNumberBoxBreakLineGap
+        moSettings(PMPCheckboxUseDefaultBreakLineStyleID) = PMPCheckboxBreakLineStyle
+        moSettings(PMPComboBreakLineStyleID) = PMPComboBreakLineStyle
 
-        moSettings(11) = PMPcmdRefresh
+        moSettings(PMPcmdRefreshID) = PMPcmdRefresh
 
         'Second page
         bRet = oPMPageDeleteBreaks.SetMessage3(My.Resources.LanguageRes.PMPDeleteBreaks_InfoMessage_Text, 4, 0, My.Resources.LanguageRes.PMPDeleteBreaks_InfoMessage_Title)
@@ -348,13 +348,13 @@ Public Class UserPMPages
         'Add the groups GROUP 1 = Breaks
         AddControlOptions = 12
         ' Group ID 5 is on the second page and is not stored in moSettings.
-        PMPDeleteBreaksGroupSelection = oPMPageDeleteBreaks.AddGroupBox(5, My.Resources.LanguageRes.PMPDeleteBreaks_GroupViews_Caption, AddControlOptions)
+        PMPDeleteBreaksGroupSelection = oPMPageDeleteBreaks.AddGroupBox(PMPDelBreaksGroupSelectionID, My.Resources.LanguageRes.PMPDeleteBreaks_GroupViews_Caption, AddControlOptions)
 
         'Selection box
         ctrlID = swControlType_e.swControlType_Selectionbox
         LeftAlign = 1
         AddControlOptions = 3
-        PMPDeleteBreaksSelection = PMPDeleteBreaksGroupSelection.AddControl(30, ctrlID, My.Resources.LanguageRes.PMPDeleteBreaks_SelectionBox_Caption, LeftAlign, AddControlOptions, My.Resources.LanguageRes.PMPDeleteBreaks_SelectionBox_Hint)
+        PMPDeleteBreaksSelection = PMPDeleteBreaksGroupSelection.AddControl(PMPDelBreaksSelectionID, ctrlID, My.Resources.LanguageRes.PMPDeleteBreaks_SelectionBox_Caption, LeftAlign, AddControlOptions, My.Resources.LanguageRes.PMPDeleteBreaks_SelectionBox_Hint)
         If Not PMPDeleteBreaksSelection Is Nothing Then
             DeleteSelOptions = New Integer() {swSelectType_e.swSelDRAWINGVIEWS}
             PMPDeleteBreaksSelection.Height = 50
