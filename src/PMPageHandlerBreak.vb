@@ -12,7 +12,7 @@ Public Class PMPageHandlerBreak
 
     Dim iComboBreakLineStyleItem As Integer
 
-    Dim moSettingObjects() As Object
+    Dim moControls() As Object
     Dim moPMPage As SolidWorks.Interop.sldworks.PropertyManagerPage2
 
     Dim PMPgroupSelection, PMPGroupVertical, PMPGroupHorizontal, PMPGroupOptions, PMPGroupPreview As SolidWorks.Interop.sldworks.PropertyManagerPageGroup
@@ -21,7 +21,7 @@ Public Class PMPageHandlerBreak
     Public mbGroupCheckedHor As Boolean
 
     Dim mbOKbeforeClose As Boolean = False
-    Dim PMPselection1 As SolidWorks.Interop.sldworks.PropertyManagerPageSelectionbox
+    Dim PMPBreakSelection As SolidWorks.Interop.sldworks.PropertyManagerPageSelectionbox
     Dim PMPSliderViewFactorVert As SolidWorks.Interop.sldworks.PropertyManagerPageSlider
     Dim PMPsliderGapVert As SolidWorks.Interop.sldworks.PropertyManagerPageSlider
     Dim PMPSliderViewFactorHor As SolidWorks.Interop.sldworks.PropertyManagerPageSlider
@@ -58,9 +58,9 @@ Public Class PMPageHandlerBreak
 
     End Function
 
-    Public Sub init2(ByRef oSelectionBox As SolidWorks.Interop.sldworks.PropertyManagerPageSelectionbox, ByRef osettings() As Object, ByRef oPMPageBreak As SolidWorks.Interop.sldworks.PropertyManagerPage2)
-        PMPselection1 = oSelectionBox
-        moSettingObjects = osettings
+    Public Sub init2(ByRef oSelectionBox As SolidWorks.Interop.sldworks.PropertyManagerPageSelectionbox, ByRef oControls() As Object, ByRef oPMPageBreak As SolidWorks.Interop.sldworks.PropertyManagerPage2)
+        PMPBreakSelection = oSelectionBox
+        moControls = oControls
         moPMPageBreak = oPMPageBreak
     End Sub
 
@@ -146,7 +146,7 @@ Public Class PMPageHandlerBreak
 
     ''' <summary>
     ''' The first activation has no group references yet, so earlier check states are restored only
-    ''' on later activations. This method relies on init2 having supplied moSettingObjects.
+    ''' on later activations. This method relies on init2 having supplied moControls.
     ''' </summary>
     Public Sub AfterActivation() Implements SolidWorks.Interop.swpublished.PropertyManagerPage2Handler5.AfterActivation
         mbSettingsChanged = False
@@ -157,19 +157,19 @@ Public Class PMPageHandlerBreak
 
         ' Array indexes match the control IDs handled in the callbacks: 1/2 groups, 10 selection
         ' box, 11 refresh, 12-15 sliders, 19 combo, 20 checkbox, 22 gap number box.
-        PMPSliderViewFactorVert = moSettingObjects(PMPsliderViewFactorVertID)
-        PMPsliderGapVert = moSettingObjects(PMPsliderGapVertID)
-        PMPSliderViewFactorHor = moSettingObjects(PMPsliderViewFactorHorID)
-        PMPsliderGapHor = moSettingObjects(PMPsliderGapHorID)
-        PMPNumberBoxBreakLineGap = moSettingObjects(PMPNumberBoxBreakLineGapID)
-        PMPCheckboxUseDefaultBreakLineStyle = moSettingObjects(PMPCheckboxUseDefaultBreakLineStyleID)
-        PMPComboBreakLineStyle = moSettingObjects(PMPComboBreakLineStyleID)
-        PMPcmdRefresh = moSettingObjects(PMPcmdRefreshID)
-        PMPgroupSelection = moSettingObjects(PMPGroupSelectionID)
-        PMPGroupVertical = moSettingObjects(PMPGroupVerticalID)
-        PMPGroupHorizontal = moSettingObjects(PMPGroupHorizontalID)
-        PMPGroupOptions = moSettingObjects(PMPGroupOptionsID)
-        PMPGroupPreview = moSettingObjects(PMPGroupPreviewID)
+        PMPSliderViewFactorVert = moControls(PMPsliderViewFactorVertID)
+        PMPsliderGapVert = moControls(PMPsliderGapVertID)
+        PMPSliderViewFactorHor = moControls(PMPsliderViewFactorHorID)
+        PMPsliderGapHor = moControls(PMPsliderGapHorID)
+        PMPNumberBoxBreakLineGap = moControls(PMPNumberBoxBreakLineGapID)
+        PMPCheckboxUseDefaultBreakLineStyle = moControls(PMPCheckboxUseDefaultBreakLineStyleID)
+        PMPComboBreakLineStyle = moControls(PMPComboBreakLineStyleID)
+        PMPcmdRefresh = moControls(PMPcmdRefreshID)
+        PMPgroupSelection = moControls(PMPGroupSelectionID)
+        PMPGroupVertical = moControls(PMPGroupVerticalID)
+        PMPGroupHorizontal = moControls(PMPGroupHorizontalID)
+        PMPGroupOptions = moControls(PMPGroupOptionsID)
+        PMPGroupPreview = moControls(PMPGroupPreviewID)
 
         With My.Settings
             PMPSliderViewFactorVert.Position = .iSliderViewFactorVert_Position
@@ -426,8 +426,8 @@ Public Class PMPageHandlerBreak
                                 ' Nothing before the first activation.
                                 Dim PMPGroupVertical, PMPGroupHorizontal As SolidWorks.Interop.sldworks.PropertyManagerPageGroup
 
-                                PMPGroupVertical = moSettingObjects(PMPGroupVerticalID)
-                                PMPGroupHorizontal = moSettingObjects(PMPGroupHorizontalID)
+                                PMPGroupVertical = moControls(PMPGroupVerticalID)
+                                PMPGroupHorizontal = moControls(PMPGroupHorizontalID)
                                 Dim iViewRatio As Integer = My.Settings.dblViewRatio
 
                                 Try
@@ -547,9 +547,9 @@ Public Class PMPageHandlerBreak
             If item = 0 Then
                 Dim PMPGroupVertical, PMPGroupHorizontal As SolidWorks.Interop.sldworks.PropertyManagerPageGroup
 
-                PMPGroupVertical = moSettingObjects(PMPGroupVerticalID)
+                PMPGroupVertical = moControls(PMPGroupVerticalID)
                 PMPGroupVertical.Checked = False
-                PMPGroupHorizontal = moSettingObjects(PMPGroupHorizontalID)
+                PMPGroupHorizontal = moControls(PMPGroupHorizontalID)
                 PMPGroupHorizontal.Checked = False
                 moView = Nothing
                 Dim bRet As Boolean
@@ -616,8 +616,8 @@ Public Class PMPageHandlerBreak
         GetSettings = New PMPSettings
         Dim swDoc As SolidWorks.Interop.sldworks.ModelDoc2
         swDoc = iSwApp.ActiveDoc
-        PMPselection1 = moSettingObjects(PMPBreakSelectionID)
-        If PMPselection1.ItemCount = 1 Then
+        PMPBreakSelection = moControls(PMPBreakSelectionID)
+        If PMPBreakSelection.ItemCount = 1 Then
             swSelMgr = swDoc.SelectionManager
             iSelect = swSelMgr.GetSelectedObjectType3(1, -1)
         End If
@@ -801,8 +801,8 @@ Public Class PMPageHandlerBreak
             swDrawingDoc.BreakView()
 
         End If
-        bRet = PMPselection1.GetSelectionFocus
-        PMPselection1.CurrentSelection = 0
+        bRet = PMPBreakSelection.GetSelectionFocus
+        PMPBreakSelection.CurrentSelection = 0
         ' The view is rebuilt before the sheet is moved back. MoveSheet(True) and MoveSheet() must
         ' stay paired, or the display remains shifted.
         bRet = swModDoc.EditRebuild3()

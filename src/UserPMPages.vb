@@ -45,7 +45,7 @@ Public Class UserPMPages
     ''' only the groups, selection box, sliders, number box, checkbox, combobox and button are
     ''' stored.
     ''' </summary>
-    Dim moSettings(PMPBreakLastID) As Object
+    Dim moControls(PMPBreakLastID) As Object
 #End Region
 #Region "PMP Controls for Breaks Delete"
     Dim PMPDeleteBreaksGroupSelection As PropertyManagerPageGroup
@@ -128,7 +128,7 @@ Public Class UserPMPages
     ''' created.
     ''' </summary>
     Public Sub AddControls()
-        Dim ctrlID As Integer
+        Dim ctrlType As Integer
         Dim LeftAlign As Integer
         Dim vComboBoxItems() As String
 
@@ -169,10 +169,10 @@ Public Class UserPMPages
 
 
         'Selection box
-        ctrlID = swControlType_e.swControlType_Selectionbox
+        ctrlType = swControlType_e.swControlType_Selectionbox
         LeftAlign = 1
         AddControlOptions = 3
-        PMPBreakSelection = PMPBreakGroupSelection.AddControl(PMPBreakSelectionID, ctrlID, My.Resources.LanguageRes.PMPBreak_SelectionBox_Caption, LeftAlign, AddControlOptions, My.Resources.LanguageRes.PMPBreak_SelectionBox_Hint)
+        PMPBreakSelection = PMPBreakGroupSelection.AddControl(PMPBreakSelectionID, ctrlType, My.Resources.LanguageRes.PMPBreak_SelectionBox_Caption, LeftAlign, AddControlOptions, My.Resources.LanguageRes.PMPBreak_SelectionBox_Hint)
         If Not PMPBreakSelection Is Nothing Then
             SelOptions = New Integer() {swSelectType_e.swSelDRAWINGVIEWS}
             PMPBreakSelection.Height = 15
@@ -188,16 +188,16 @@ Public Class UserPMPages
 
         'GROUP BREAK VERTICAL
         'Label for Slider VIEW FACTOR
-        ctrlID = swControlType_e.swControlType_Label
+        ctrlType = swControlType_e.swControlType_Label
         LeftAlign = 1
         AddControlOptions = 7
-        PMPLabelViewFactorVert = PMPBreakGroupVertical.AddControl(PMPLabelViewFactorID, ctrlID, My.Resources.LanguageRes.PMPBreak_Label_ViewFactorVert_Caption, LeftAlign, AddControlOptions, My.Resources.LanguageRes.PMPBreak_Label_ViewFactorVert_Hint)
+        PMPLabelViewFactorVert = PMPBreakGroupVertical.AddControl(PMPLabelViewFactorID, ctrlType, My.Resources.LanguageRes.PMPBreak_Label_ViewFactorVert_Caption, LeftAlign, AddControlOptions, My.Resources.LanguageRes.PMPBreak_Label_ViewFactorVert_Hint)
 
         'Slider for VIEW FACTOR
-        ctrlID = swControlType_e.swControlType_Slider
+        ctrlType = swControlType_e.swControlType_Slider
         LeftAlign = 1
         AddControlOptions = 3
-        PMPSliderViewFactorVert = PMPBreakGroupVertical.AddControl(PMPsliderViewFactorVertID, ctrlID, My.Resources.LanguageRes.PMPBreak_Slider_ViewFactorVert_Caption, LeftAlign, AddControlOptions, My.Resources.LanguageRes.PMPBreak_Slider_ViewFactorVert_Hint)
+        PMPSliderViewFactorVert = PMPBreakGroupVertical.AddControl(PMPsliderViewFactorVertID, ctrlType, My.Resources.LanguageRes.PMPBreak_Slider_ViewFactorVert_Caption, LeftAlign, AddControlOptions, My.Resources.LanguageRes.PMPBreak_Slider_ViewFactorVert_Hint)
         If Not PMPSliderViewFactorVert Is Nothing Then
             ' The lower bound is 1, so the view factor slider can never reach 0.
             PMPSliderViewFactorVert.SetRange(1, 100)
@@ -209,16 +209,16 @@ Public Class UserPMPages
 
         '******
         'Label for Slider GAP
-        ctrlID = swControlType_e.swControlType_Label
+        ctrlType = swControlType_e.swControlType_Label
         LeftAlign = 1
         AddControlOptions = 7
-        PMPLabelGapVert = PMPBreakGroupVertical.AddControl(PMPLabelGapVertID, ctrlID, My.Resources.LanguageRes.PMPBreak_Label_Gap_Vert_Caption, LeftAlign, AddControlOptions, My.Resources.LanguageRes.PMPBreak_Label_Gap_Vert_Hint)
+        PMPLabelGapVert = PMPBreakGroupVertical.AddControl(PMPLabelGapVertID, ctrlType, My.Resources.LanguageRes.PMPBreak_Label_Gap_Vert_Caption, LeftAlign, AddControlOptions, My.Resources.LanguageRes.PMPBreak_Label_Gap_Vert_Hint)
 
         'Slider for GAP
-        ctrlID = swControlType_e.swControlType_Slider
+        ctrlType = swControlType_e.swControlType_Slider
         LeftAlign = 1
         AddControlOptions = 3
-        PMPSliderGapVert = PMPBreakGroupVertical.AddControl(PMPsliderGapVertID, ctrlID, My.Resources.LanguageRes.PMPBreak_Slider_Gap_Hor_Caption, LeftAlign, AddControlOptions, My.Resources.LanguageRes.PMPBreak_Slider_Gap_Hor_Hint)
+        PMPSliderGapVert = PMPBreakGroupVertical.AddControl(PMPsliderGapVertID, ctrlType, My.Resources.LanguageRes.PMPBreak_Slider_Gap_Hor_Caption, LeftAlign, AddControlOptions, My.Resources.LanguageRes.PMPBreak_Slider_Gap_Hor_Hint)
         If Not PMPSliderViewFactorVert Is Nothing Then
             ' The gap range comes from user settings rather than fixed values, and the vertical
             ' and horizontal gap sliders share it.
@@ -232,16 +232,16 @@ Public Class UserPMPages
 
         'GROUP BREAK HORIZONTAL
         'Label for Slider VIEW FACTOR
-        ctrlID = swControlType_e.swControlType_Label
+        ctrlType = swControlType_e.swControlType_Label
         LeftAlign = 1
         AddControlOptions = 7
-        PMPLabelViewFactorHor = PMPBreakGroupHorizontal.AddControl(PMPLabelViewFactorID, ctrlID, My.Resources.LanguageRes.PMPBreak_Label_ViewFactorHor_Caption, LeftAlign, AddControlOptions, My.Resources.LanguageRes.PMPBreak_Label_ViewFactorHor_Hint)
+        PMPLabelViewFactorHor = PMPBreakGroupHorizontal.AddControl(PMPLabelViewFactorID, ctrlType, My.Resources.LanguageRes.PMPBreak_Label_ViewFactorHor_Caption, LeftAlign, AddControlOptions, My.Resources.LanguageRes.PMPBreak_Label_ViewFactorHor_Hint)
 
         'Slider for VIEW FACTOR
-        ctrlID = swControlType_e.swControlType_Slider
+        ctrlType = swControlType_e.swControlType_Slider
         LeftAlign = 1
         AddControlOptions = 3
-        PMPSliderViewFactorHor = PMPBreakGroupHorizontal.AddControl(PMPsliderViewFactorHorID, ctrlID, My.Resources.LanguageRes.PMPBreak_Slider_ViewFactorHor_Caption, LeftAlign, AddControlOptions, My.Resources.LanguageRes.PMPBreak_Slider_ViewFactorHor_Hint)
+        PMPSliderViewFactorHor = PMPBreakGroupHorizontal.AddControl(PMPsliderViewFactorHorID, ctrlType, My.Resources.LanguageRes.PMPBreak_Slider_ViewFactorHor_Caption, LeftAlign, AddControlOptions, My.Resources.LanguageRes.PMPBreak_Slider_ViewFactorHor_Hint)
         If Not PMPSliderViewFactorHor Is Nothing Then
             ' The horizontal view factor has the same 1 to 100 range as the vertical one.
             PMPSliderViewFactorHor.SetRange(1, 100)
@@ -252,16 +252,16 @@ Public Class UserPMPages
         End If
         '******
         'Label for Slider GAP
-        ctrlID = swControlType_e.swControlType_Label
+        ctrlType = swControlType_e.swControlType_Label
         LeftAlign = 1
         AddControlOptions = 7
-        PMPLabelGapHor = PMPBreakGroupHorizontal.AddControl(PMPLabelGapHorID, ctrlID, My.Resources.LanguageRes.PMPBreak_Label_Gap_Hor_Caption, LeftAlign, AddControlOptions, My.Resources.LanguageRes.PMPBreak_Label_Gap_Hor_Hint)
+        PMPLabelGapHor = PMPBreakGroupHorizontal.AddControl(PMPLabelGapHorID, ctrlType, My.Resources.LanguageRes.PMPBreak_Label_Gap_Hor_Caption, LeftAlign, AddControlOptions, My.Resources.LanguageRes.PMPBreak_Label_Gap_Hor_Hint)
 
         'Slider for GAP
-        ctrlID = swControlType_e.swControlType_Slider
+        ctrlType = swControlType_e.swControlType_Slider
         LeftAlign = 1
         AddControlOptions = 3
-        PMPSliderGapHor = PMPBreakGroupHorizontal.AddControl(PMPsliderGapHorID, ctrlID, My.Resources.LanguageRes.PMPBreak_Slider_Gap_Hor_Caption, LeftAlign, AddControlOptions, My.Resources.LanguageRes.PMPBreak_Slider_Gap_Hor_Hint)
+        PMPSliderGapHor = PMPBreakGroupHorizontal.AddControl(PMPsliderGapHorID, ctrlType, My.Resources.LanguageRes.PMPBreak_Slider_Gap_Hor_Caption, LeftAlign, AddControlOptions, My.Resources.LanguageRes.PMPBreak_Slider_Gap_Hor_Hint)
         If Not PMPSliderGapHor Is Nothing Then
             PMPSliderGapHor.SetRange(My.Settings.iSliderGap_RangeMin, My.Settings.iSliderGap_RangeMaxInPercent_x_2)
             PMPSliderGapHor.Position = My.Settings.iSliderGapHor_Position
@@ -273,16 +273,16 @@ Public Class UserPMPages
         '*******
         'GROUP BREAK LINE GAP
         'Label for break line gap
-        ctrlID = swControlType_e.swControlType_Label
+        ctrlType = swControlType_e.swControlType_Label
         LeftAlign = 1
         AddControlOptions = 7
-        PMPLabelBreakLineGap = PMPBreakGroupOptions.AddControl(PMPLabelBreakLineGapID, ctrlID, My.Resources.LanguageRes.PMPBreak_LabelBreakLineGap_Caption, LeftAlign, AddControlOptions, My.Resources.LanguageRes.PMPBreak_LabelBreakLineGap_Hint)
+        PMPLabelBreakLineGap = PMPBreakGroupOptions.AddControl(PMPLabelBreakLineGapID, ctrlType, My.Resources.LanguageRes.PMPBreak_LabelBreakLineGap_Caption, LeftAlign, AddControlOptions, My.Resources.LanguageRes.PMPBreak_LabelBreakLineGap_Hint)
 
         'Number box for break line gap
-        ctrlID = swControlType_e.swControlType_Numberbox
+        ctrlType = swControlType_e.swControlType_Numberbox
         LeftAlign = 1
         AddControlOptions = 3
-        PMPNumberBoxBreakLineGap = PMPBreakGroupOptions.AddControl(PMPNumberBoxBreakLineGapID, ctrlID, My.Resources.LanguageRes.PMPBreak_NumberBoxBreakLineGap_Caption, LeftAlign, AddControlOptions, My.Resources.LanguageRes.PMPBreak_NumberBoxBreakLineGap_Hint)
+        PMPNumberBoxBreakLineGap = PMPBreakGroupOptions.AddControl(PMPNumberBoxBreakLineGapID, ctrlType, My.Resources.LanguageRes.PMPBreak_NumberBoxBreakLineGap_Caption, LeftAlign, AddControlOptions, My.Resources.LanguageRes.PMPBreak_NumberBoxBreakLineGap_Hint)
         If Not PMPNumberBoxBreakLineGap Is Nothing Then
             ' The user preference value is scaled by 1000 before it is passed on. For example, a
             ' stored 0.01 becomes 10. The range is 0.0 to 100.0, with both ends allowed.
@@ -291,19 +291,19 @@ Public Class UserPMPages
         End If
 
         'Checkbox for default break line style
-        ctrlID = swControlType_e.swControlType_Checkbox
+        ctrlType = swControlType_e.swControlType_Checkbox
         LeftAlign = 1
         AddControlOptions = 3
-        PMPCheckboxBreakLineStyle = PMPBreakGroupOptions.AddControl(PMPCheckboxUseDefaultBreakLineStyleID, ctrlID, My.Resources.LanguageRes.PMPBreak_CheckboxBreakLineStyle_Caption, LeftAlign, AddControlOptions, My.Resources.LanguageRes.PMPBreak_CheckboxBreakLineStyle_Hint)
+        PMPCheckboxBreakLineStyle = PMPBreakGroupOptions.AddControl(PMPCheckboxUseDefaultBreakLineStyleID, ctrlType, My.Resources.LanguageRes.PMPBreak_CheckboxBreakLineStyle_Caption, LeftAlign, AddControlOptions, My.Resources.LanguageRes.PMPBreak_CheckboxBreakLineStyle_Hint)
         If Not PMPCheckboxBreakLineStyle Is Nothing Then
             PMPCheckboxBreakLineStyle.Checked = My.Settings.bUseDefaultBreakLineStyle
         End If
 
         'Combobox with 4 options
-        ctrlID = swControlType_e.swControlType_Combobox
+        ctrlType = swControlType_e.swControlType_Combobox
         LeftAlign = 1
         AddControlOptions = 3
-        PMPComboBreakLineStyle = PMPBreakGroupOptions.AddControl(PMPComboBreakLineStyleID, ctrlID, My.Resources.LanguageRes.PMPBreak_List_BreakLineStyle_Caption, LeftAlign, AddControlOptions, My.Resources.LanguageRes.PMPBreak_List_BreakLineStyle_Hint)
+        PMPComboBreakLineStyle = PMPBreakGroupOptions.AddControl(PMPComboBreakLineStyleID, ctrlType, My.Resources.LanguageRes.PMPBreak_List_BreakLineStyle_Caption, LeftAlign, AddControlOptions, My.Resources.LanguageRes.PMPBreak_List_BreakLineStyle_Hint)
         If Not PMPComboBreakLineStyle Is Nothing Then
             ' The order of these four items defines the index stored in the last-selection
             ' setting. Reordering them changes which style a saved value selects.
@@ -316,45 +316,45 @@ Public Class UserPMPages
         End If
 
         'Refresh button for the preview
-        ctrlID = swControlType_e.swControlType_Button
+        ctrlType = swControlType_e.swControlType_Button
         LeftAlign = 1
         AddControlOptions = 3
-        PMPcmdRefresh = PMPBreakGroupPreview.AddControl(PMPcmdRefreshID, ctrlID, My.Resources.LanguageRes.PMPBreak_cmdRefresh_Caption, LeftAlign, AddControlOptions, My.Resources.LanguageRes.PMPBreak_cmdRefresh_Hint)
+        PMPcmdRefresh = PMPBreakGroupPreview.AddControl(PMPcmdRefreshID, ctrlType, My.Resources.LanguageRes.PMPBreak_cmdRefresh_Caption, LeftAlign, AddControlOptions, My.Resources.LanguageRes.PMPBreak_cmdRefresh_Hint)
 
         ' Store each control at the index of its own ID. A control whose ID changes must move to
         ' the matching slot here as well.
-        moSettings(PMPGroupSelectionID) = PMPBreakGroupSelection
-        moSettings(PMPGroupVerticalID) = PMPBreakGroupVertical
-        moSettings(PMPGroupHorizontalID) = PMPBreakGroupHorizontal
-        moSettings(PMPGroupOptionsID) = PMPBreakGroupOptions
-        moSettings(PMPGroupPreviewID) = PMPBreakGroupPreview
+        moControls(PMPGroupSelectionID) = PMPBreakGroupSelection
+        moControls(PMPGroupVerticalID) = PMPBreakGroupVertical
+        moControls(PMPGroupHorizontalID) = PMPBreakGroupHorizontal
+        moControls(PMPGroupOptionsID) = PMPBreakGroupOptions
+        moControls(PMPGroupPreviewID) = PMPBreakGroupPreview
 
-        moSettings(PMPBreakSelectionID) = PMPBreakSelection
+        moControls(PMPBreakSelectionID) = PMPBreakSelection
 
-        moSettings(PMPsliderViewFactorVertID) = PMPSliderViewFactorVert
-        moSettings(PMPsliderGapVertID) = PMPSliderGapVert
-        moSettings(PMPsliderViewFactorHorID) = PMPSliderViewFactorHor
-        moSettings(PMPsliderGapHorID) = PMPSliderGapHor
+        moControls(PMPsliderViewFactorVertID) = PMPSliderViewFactorVert
+        moControls(PMPsliderGapVertID) = PMPSliderGapVert
+        moControls(PMPsliderViewFactorHorID) = PMPSliderViewFactorHor
+        moControls(PMPsliderGapHorID) = PMPSliderGapHor
 
-        moSettings(PMPNumberBoxBreakLineGapID) = PMPNumberBoxBreakLineGap
-        moSettings(PMPCheckboxUseDefaultBreakLineStyleID) = PMPCheckboxBreakLineStyle
-        moSettings(PMPComboBreakLineStyleID) = PMPComboBreakLineStyle
+        moControls(PMPNumberBoxBreakLineGapID) = PMPNumberBoxBreakLineGap
+        moControls(PMPCheckboxUseDefaultBreakLineStyleID) = PMPCheckboxBreakLineStyle
+        moControls(PMPComboBreakLineStyleID) = PMPComboBreakLineStyle
 
-        moSettings(PMPcmdRefreshID) = PMPcmdRefresh
+        moControls(PMPcmdRefreshID) = PMPcmdRefresh
 
         'Second page
         bRet = oPMPageDeleteBreaks.SetMessage3(My.Resources.LanguageRes.PMPDeleteBreaks_InfoMessage_Text, 4, 0, My.Resources.LanguageRes.PMPDeleteBreaks_InfoMessage_Title)
 
         'Add the groups GROUP 1 = Breaks
         AddControlOptions = 12
-        ' Group ID 5 is on the second page and is not stored in moSettings.
+        ' Group ID 5 is on the second page and is not stored in moControls.
         PMPDeleteBreaksGroupSelection = oPMPageDeleteBreaks.AddGroupBox(PMPDelBreaksGroupSelectionID, My.Resources.LanguageRes.PMPDeleteBreaks_GroupViews_Caption, AddControlOptions)
 
         'Selection box
-        ctrlID = swControlType_e.swControlType_Selectionbox
+        ctrlType = swControlType_e.swControlType_Selectionbox
         LeftAlign = 1
         AddControlOptions = 3
-        PMPDeleteBreaksSelection = PMPDeleteBreaksGroupSelection.AddControl(PMPDelBreaksSelectionID, ctrlID, My.Resources.LanguageRes.PMPDeleteBreaks_SelectionBox_Caption, LeftAlign, AddControlOptions, My.Resources.LanguageRes.PMPDeleteBreaks_SelectionBox_Hint)
+        PMPDeleteBreaksSelection = PMPDeleteBreaksGroupSelection.AddControl(PMPDelBreaksSelectionID, ctrlType, My.Resources.LanguageRes.PMPDeleteBreaks_SelectionBox_Caption, LeftAlign, AddControlOptions, My.Resources.LanguageRes.PMPDeleteBreaks_SelectionBox_Hint)
         If Not PMPDeleteBreaksSelection Is Nothing Then
             DeleteSelOptions = New Integer() {swSelectType_e.swSelDRAWINGVIEWS}
             PMPDeleteBreaksSelection.Height = 50
@@ -370,10 +370,10 @@ Public Class UserPMPages
 
         'Pass the controls to the Page Handlers to generate our custom property manager
         If Not PMPBreakSelection Is Nothing Then
-            ' This has to run after every slot of moSettings is filled, because the handler
+            ' This has to run after every slot of moControls is filled, because the handler
             ' receives the array as it stands at this point. If the selection box could not be
             ' created, the handler never gets the controls.
-            handlerBreak.init2(PMPBreakSelection, moSettings, oPMPageBreaks)
+            handlerBreak.init2(PMPBreakSelection, moControls, oPMPageBreaks)
         End If
 
         'Add the help entry to the Help menu for each document type
