@@ -235,7 +235,7 @@ Module BroVAst_ModelAnalysis
         '''----------------------------------------------------
         ReDim aAllCurveParams(17, 0)
         'GetType = 1 for Part, GetType = 2 for assemblies
-        If swRefModel.GetType = 2 Then
+        If swRefModel.GetType = SolidWorks.Interop.swconst.swDocumentTypes_e.swDocASSEMBLY Then
             Dim swAssybliesTopLevelConfiguration As SolidWorks.Interop.sldworks.Configuration
             Dim swRootComponent As SolidWorks.Interop.sldworks.Component2
             Dim swComp As SolidWorks.Interop.sldworks.Component2
@@ -268,7 +268,7 @@ Module BroVAst_ModelAnalysis
                 swMathTransform = swComp.Transform2
                 EdgeInformation(swPart, bTransForm, swMathTransform, aAllCurveParams)
             Next i
-        ElseIf swRefModel.GetType = 1 Then
+        ElseIf swRefModel.GetType = SolidWorks.Interop.swconst.swDocumentTypes_e.swDocPART Then
             swPart = swRefModel
             ' A single part is read in its own coordinates, so no transform is applied.
             bTransForm = False
@@ -309,7 +309,6 @@ Module BroVAst_ModelAnalysis
         Dim EIterator As Integer
         Dim lenContourDataArray As Integer
         Dim lUserProgressBarStatus As Integer
-        Dim oSWPart As SolidWorks.Interop.sldworks.PartDoc
         Dim oUserProgressBar As SolidWorks.Interop.sldworks.UserProgressBar = Nothing
         '''-------------------------------------------------------------------------------------------------------------------------
         ' Start of Code
@@ -328,8 +327,7 @@ Module BroVAst_ModelAnalysis
         ' Bring up progress bar.
         boolstatus = moSwApp.GetUserProgressBar(oUserProgressBar)
         ' Get all the bodies in part.
-        oSWPart = oPartDoc
-        Dim vBodies As Object = oSWPart.GetBodies2(-1, False)
+        Dim vBodies As Object = oPartDoc.GetBodies2(-1, False)
         For lSwBodyIterator = 0 To UBound(vBodies)
             ' Get a body from the part
             swBody = vBodies(lSwBodyIterator)

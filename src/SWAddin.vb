@@ -136,7 +136,7 @@ Partial Public Class SwAddin
             AddCommandMgr()
 
             'Setup the Event Handlers
-            SwEventPtr = CType(iSwApp, SldWorks)
+            SwEventPtr = iSwApp
             ' Must exist before AttachEventHandlers, which looks up documents in it.
             openDocs = New Hashtable()
             AttachEventHandlers()
@@ -168,10 +168,6 @@ Partial Public Class SwAddin
 
         Dim iCmdGroup As ICommandGroup
         Dim iBmp As New BitmapHandler()
-        Dim thisAssembly As System.Reflection.Assembly
-
-        'register images
-        thisAssembly = System.Reflection.Assembly.GetAssembly(Me.GetType())
 
         ' Group id 1 must match the id passed to RemoveCommandGroup.
         iCmdGroup = iCmdMgr.CreateCommandGroup(1, My.Resources.LanguageRes.Menu_Title, My.Resources.LanguageRes.Menu_Title, My.Resources.LanguageRes.Menu_Hint, 5)
@@ -202,8 +198,6 @@ Partial Public Class SwAddin
         iCmdGroup.HasToolbar = True
         iCmdGroup.HasMenu = True
         iCmdGroup.Activate()
-
-        thisAssembly = Nothing
 
         iBmp.Dispose()
 
@@ -474,11 +468,11 @@ Partial Public Class SwAddin
         If openDocs.Contains(modDoc) = False Then
 
             Select Case modDoc.GetType
-                Case CType(swDocumentTypes_e.swDocPART, Integer)
+                Case swDocumentTypes_e.swDocPART
                     handler = New PartEventHandler()
-                Case CType(swDocumentTypes_e.swDocASSEMBLY, Integer)
+                Case swDocumentTypes_e.swDocASSEMBLY
                     handler = New AssemblyEventHandler()
-                Case CType(swDocumentTypes_e.swDocDRAWING, Integer)
+                Case swDocumentTypes_e.swDocDRAWING
                     handler = New DrawingEventHandler()
             End Select
 
