@@ -170,9 +170,7 @@ Module BroVAst_Bruchkantenansicht1
                         oBreakLinesSelected(iCount) = oBreakLine
                         iCount += 1
 
-                        If bShowProgressbar = True Then
-                            If bShowProgressbar = True Then SetProgress = swProgressBar.UpdateProgress(iCount)
-                        End If
+                        If bShowProgressbar = True Then SetProgress = swProgressBar.UpdateProgress(iCount)
 
                     End If
                 Next loopCount
@@ -244,19 +242,19 @@ Module BroVAst_Bruchkantenansicht1
         Dim iRow As Integer
         Dim dblDiffBreakline As Double
         Dim dblDimDistance As Double
-        Dim lMaxGap As Double
+        Dim dblSheetLength As Double
         Dim iGap As Integer
         Dim iFactor As Integer
         Dim iBound As Integer
         Dim iMaxDivisor As Integer
         Dim dblDistAfterShortening As Double
         Dim dblDistEnd As Double
-        Dim dblDistEndRond As Double
+        Dim dblLengthToRemove As Double
         Dim dblBreakLineGap As Double
 
-        Dim dblOutlineWidth As Double
-        Dim dblOutlineHeight As Double
-        Dim vValue As Double
+        Dim dblSheetWidth As Double
+        Dim dblSheetHeight As Double
+        Dim dblRemovedLength As Double
 
         Dim dblViewWidthOriginal As Double
         Dim dblViewHeightOriginal As Double
@@ -264,17 +262,12 @@ Module BroVAst_Bruchkantenansicht1
         Dim dPosOff As Double
 
         Dim lCount As Long
-        Dim lCount2 As Long
-        Dim lCount3 As Long
+        Dim lOrientation As Long
+        Dim lStyle As Long
         Dim SetProgress As Integer
 
         Dim iStyle As Integer
         Dim oBreakLineReturn As BreakLine
-
-        Dim oPropertyManagerPage As PropertyManagerPage2 = oPMP
-
-        Dim oDrawing As DrawingDoc = oDrawingDoc
-        Dim modDoc As ModelDoc2 = oDrawingDoc
 
         'Neue Bruchpositionen
         Dim dblDistAfterShorteningFinal(0) As Double
@@ -317,24 +310,21 @@ Module BroVAst_Bruchkantenansicht1
             dblDiffBreakline = My.Settings.dblMinDistanceToNextElement_in_m
 
             Dim oSheet As Sheet = oView.Sheet
-            Dim lRet As Long = oSheet.GetSize(dblOutlineWidth, dblOutlineHeight)
+            Dim lRet As Long = oSheet.GetSize(dblSheetWidth, dblSheetHeight)
 
             ' Alignment 0 compares the view's Y dimension with the sheet height; otherwise X is
             ' compared with the sheet width.
             If ByteAlignment = 0 Then
-                lMaxGap = dblOutlineHeight
+                dblSheetLength = dblSheetHeight
                 dblDimDistance = mdblDimY
             Else
-                lMaxGap = dblOutlineWidth
+                dblSheetLength = dblSheetWidth
                 dblDimDistance = mdblDimX
             End If
 
             ' The setting is in millimetres; dividing by 1000 matches the metre values it is
             ' combined with.
             dblBreakLineGap = oSettings.mdblBreakLineGap / 1000
-
-            For Each oRow As DataRow In tblBreakViews.Rows
-            Next oRow
 
             'Ziel: Faktor von Bruchansichtslänge zu Zeichnungsfeldlänge einhalten oder übertreffen
 
@@ -378,8 +368,8 @@ Module BroVAst_Bruchkantenansicht1
             For iRow = 0 To iBound
 
                 ' Removable length is the zone minus the clearance to the next element on both
-                ' sides minus the break gap. Example: 0.5 - 2*0.01 - 0.005 = 0.475 m. The loop
-                ' condition at 310 keeps this positive.
+                ' sides minus the break gap. Example: 0.5 - 2*0.01 - 0.005 = 0.475 m. The
+                ' condition of the loop above keeps this positive.
                 dblDistAfterShorteningFinal(iRow) = dblDistAfterShorteningFinal(iRow) - 2 * dblDiffBreakline - dblBreakLineGap
 
                 If bShowProgressbar = True Then
@@ -394,11 +384,11 @@ Module BroVAst_Bruchkantenansicht1
             Next iRow
 
             'Größenvergleich: Gesucht Faktor für alle möglichst gleichmäßige Verkürzung
-            dblDistEndRond = dblDimDistance - lMaxGap * iFactor / 100
+            dblLengthToRemove = dblDimDistance - dblSheetLength * iFactor / 100
             iMaxDivisor = 100
 
             ' When the view already fits the share, nothing is shortened and the routine leaves.
-            If (dblDistEndRond > 0) = True Then
+            If (dblLengthToRemove > 0) = True Then
 
                 ' Searches for the smallest divisor d from 2 up for which cutting (d-1)/d of every
                 ' removable length removes more than needed. Each row then keeps length/d, so all
@@ -406,12 +396,12 @@ Module BroVAst_Bruchkantenansicht1
                 ' to remove: d=2 cuts 0.25, d=3 cuts 0.333, so d=3 keeps 0.1 and 0.0667 m. At 100
                 ' the divisor is applied even if the target is not reached.
                 For iDivisor As Integer = 2 To iMaxDivisor        '100 Faktor max. kann angepasst werden.
-                    vValue = 0
+                    dblRemovedLength = 0
                     For iRow = 0 To iBound
-                        vValue = vValue + dblDistAfterShorteningFinal(iRow) * (iDivisor - 1) / iDivisor
+                        dblRemovedLength = dblRemovedLength + dblDistAfterShorteningFinal(iRow) * (iDivisor - 1) / iDivisor
                     Next iRow
 
-                    If vValue > dblDistEndRond Or iDivisor = iMaxDivisor Then
+                    If dblRemovedLength > dblLengthToRemove Or iDivisor = iMaxDivisor Then
                         For iRow = 0 To iBound
                             dblDistAfterShorteningFinal(iRow) = dblDistAfterShorteningFinal(iRow) / iDivisor
                         Next iRow
@@ -456,7 +446,7 @@ Module BroVAst_Bruchkantenansicht1
             ' Each pass unbreaks the view before measuring, so the outline compared with the
             ' original is the full view and only one break exists right after InsertBreak.
             If oView.IsBroken = True Then
-                oDrawing.UnBreakView()
+                oDrawingDoc.UnBreakView()
             End If
 
             'Nachdem Länge gekürzt. Bruchansicht positionieren!
@@ -510,13 +500,13 @@ Module BroVAst_Bruchkantenansicht1
             If bOriginalBreakLines = False Then
 
                 ' In computed mode column 3 holds 0 or 1 and is mapped to the InsertBreak values 1
-                ' and 2. The branch at 480 passes the column unchanged, so there the table already
-                ' holds 1 or 2, as the checks at 439 and 446 expect.
+                ' and 2. The Else branch passes the column unchanged, so there the table already
+                ' holds 1 or 2, as the checks of the original breaks above expect.
                 Select Case tblBreakViews.Rows(iBound - iRow).Item(3)           'Orientation
                     Case 0
-                        lCount2 = 1
+                        lOrientation = 1
                     Case 1
-                        lCount2 = 2
+                        lOrientation = 2
                     Case Else
                         MsgBox("Wrong Parameter 'ByteAlignment' in 'PrepareBreakView' function!")
                 End Select
@@ -525,19 +515,19 @@ Module BroVAst_Bruchkantenansicht1
                 ' to 3 and 2, not in order.
                 Select Case tblBreakViews.Rows(iBound - iRow).Item(2)            'Style
                     Case 0
-                        lCount3 = 1
+                        lStyle = 1
                     Case 1
-                        lCount3 = 3
+                        lStyle = 3
                     Case 2
-                        lCount3 = 2
+                        lStyle = 2
                     Case 3
-                        lCount3 = 4
+                        lStyle = 4
                 End Select
 
             Else
 
-                lCount2 = CLng(tblBreakViews.Rows(iRow).Item(3))           'Orientation
-                lCount3 = CLng(tblBreakViews.Rows(iRow).Item(2))           'Style
+                lOrientation = CLng(tblBreakViews.Rows(iRow).Item(3))           'Orientation
+                lStyle = CLng(tblBreakViews.Rows(iRow).Item(2))           'Style
                 ' ReDim without Preserve zeroes the array, so the kept-length term adds nothing
                 ' and breaks go exactly to the stored positions.
                 ReDim dblDistAfterShorteningFinal(iBound)
@@ -553,7 +543,7 @@ Module BroVAst_Bruchkantenansicht1
             ' same, so the kept length is split evenly on both sides. Example: zone 0.10 to 0.60
             ' m, clearance 0.01, kept 0.05 gives 0.135 to 0.565. dPosOff moves table coordinates
             ' into the view's current frame.
-            oBreakLineReturn = oView.InsertBreak(lCount2, tblBreakViews.Rows(iRow).Item(0) + dblDiffBreakline + dblDistAfterShorteningFinal(iRow) / 2 - dPosOff, tblBreakViews.Rows(iRow).Item(1) - dblDiffBreakline - dblDistAfterShorteningFinal(iRow) / 2 - dPosOff, lCount3)
+            oBreakLineReturn = oView.InsertBreak(lOrientation, tblBreakViews.Rows(iRow).Item(0) + dblDiffBreakline + dblDistAfterShorteningFinal(iRow) / 2 - dPosOff, tblBreakViews.Rows(iRow).Item(1) - dblDiffBreakline - dblDistAfterShorteningFinal(iRow) / 2 - dPosOff, lStyle)
 
             If oBreakLineReturn Is Nothing Then
                 MsgBox(My.Resources.LanguageRes.Msg_Error_Make_BreakLine)
@@ -567,7 +557,7 @@ Module BroVAst_Bruchkantenansicht1
 
                 Dim oBreakLineProperty As BreakLine
                 Dim vBreakLines2() As Object
-                Dim iForeach As Integer
+                Dim iLastBreakLine As Integer
 
                 adblPosition = Nothing
                 adblOutline = Nothing
@@ -592,13 +582,13 @@ Module BroVAst_Bruchkantenansicht1
 
                 'Moves break line to the bottom
                 vBreakLines2 = oView.GetBreakLines
-                iForeach = UBound(vBreakLines2)
+                iLastBreakLine = UBound(vBreakLines2)
 
                 ' Only a view with exactly one break line is moved back. Both positions shift by
                 ' the same amount, so the break width stays unchanged.
-                If dPosOff <> 0 And iForeach = 0 Then
-                    oBreakLineProperty = vBreakLines2(iForeach)
-                    oBreakLineProperty.SetPosition(vBreakLines2(iForeach).GetPosition(0) - dPosOff, vBreakLines2(iForeach).GetPosition(1) - dPosOff)
+                If dPosOff <> 0 And iLastBreakLine = 0 Then
+                    oBreakLineProperty = vBreakLines2(iLastBreakLine)
+                    oBreakLineProperty.SetPosition(vBreakLines2(iLastBreakLine).GetPosition(0) - dPosOff, vBreakLines2(iLastBreakLine).GetPosition(1) - dPosOff)
                 End If
 
             End If
@@ -645,13 +635,10 @@ Module BroVAst_Bruchkantenansicht1
 
         Dim iBreakLinesCount As Integer
         Dim lCount As Long
-        Dim lCount2 As Long
+        Dim lOrientation As Long
         Dim SetProgress As Integer
 
         Dim oBreakLineReturn As BreakLine
-
-        Dim oDrawing As DrawingDoc = oDrawingDoc
-        Dim modDoc As ModelDoc2 = oDrawingDoc
 
         Dim swProgressBar As SolidWorks.Interop.sldworks.UserProgressBar = Nothing
         Dim bSetProgressBar As Boolean
@@ -683,7 +670,7 @@ Module BroVAst_Bruchkantenansicht1
             For iRow = 0 To iBreakLinesCount - 1
 
                 If oView.IsBroken = True Then
-                    oDrawing.UnBreakView()
+                    oDrawingDoc.UnBreakView()
                 End If
 
                 'Bruchansicht positionieren!
@@ -695,15 +682,15 @@ Module BroVAst_Bruchkantenansicht1
                 adblPosition = oView.Position
                 adblOutline = oView.GetOutline
 
-                lCount2 = tblBreakViews.Rows(0).Item(3)
+                lOrientation = tblBreakViews.Rows(0).Item(3)
 
-                If lCount2 = 1 Then
+                If lOrientation = 1 Then
 
                     If Round(dblViewHeightOriginal, lRound) = Round(adblOutline(3) - adblOutline(1), lRound) Then
                         dPosOff = adblOutlineOriginal(1) - adblOutline(1)
                     End If
 
-                ElseIf lCount2 = 2 Then
+                ElseIf lOrientation = 2 Then
 
                     If Round(dblViewWidthOriginal, lRound) = Round(adblOutline(2) - adblOutline(0), lRound) Then
                         dPosOff = adblOutlineOriginal(0) - adblOutline(0)
@@ -727,15 +714,15 @@ Module BroVAst_Bruchkantenansicht1
                     adblPosition = oView.Position
                     adblOutline = oView.GetOutline
 
-                    lCount2 = tblBreakViews.Rows(0).Item(3)
+                    lOrientation = tblBreakViews.Rows(0).Item(3)
 
-                    If lCount2 = 1 Then
+                    If lOrientation = 1 Then
 
                         If Round(dblViewHeightOriginal, lRound) = Round(adblOutline(3) - adblOutline(1), lRound) Then
                             dPosOff = adblOutlineOriginal(1) - adblOutline(1)
                         End If
 
-                    ElseIf lCount2 = 2 Then
+                    ElseIf lOrientation = 2 Then
 
                         If Round(dblViewWidthOriginal, lRound) = Round(adblOutline(2) - adblOutline(0), lRound) Then
                             dPosOff = adblOutlineOriginal(0) - adblOutline(0)
@@ -745,15 +732,15 @@ Module BroVAst_Bruchkantenansicht1
 
                     Dim oBreakLineProperty As BreakLine
                     Dim vBreakLines2() As Object
-                    Dim iForeach As Integer
+                    Dim iLastBreakLine As Integer
 
                     vBreakLines2 = oView.GetBreakLines
 
-                    iForeach = UBound(vBreakLines2)
+                    iLastBreakLine = UBound(vBreakLines2)
 
-                    If (dPosOff <> 0) And iForeach = 0 Then
-                        oBreakLineProperty = vBreakLines2(iForeach)
-                        oBreakLineProperty.SetPosition(vBreakLines2(iForeach).GetPosition(0) - dPosOff, vBreakLines2(iForeach).GetPosition(1) - dPosOff)
+                    If (dPosOff <> 0) And iLastBreakLine = 0 Then
+                        oBreakLineProperty = vBreakLines2(iLastBreakLine)
+                        oBreakLineProperty.SetPosition(vBreakLines2(iLastBreakLine).GetPosition(0) - dPosOff, vBreakLines2(iLastBreakLine).GetPosition(1) - dPosOff)
                     End If
 
                 End If
