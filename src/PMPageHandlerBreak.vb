@@ -100,7 +100,7 @@ Public Class PMPageHandlerBreak
 
             Dim tblOriginalBreakViewsW As DataTable
             Dim tblOriginalBreakViewsH As DataTable
-            Dim iGapOriginal As Double
+            Dim dblGapOriginal As Double
 
             ' Orientation 0 drops rows with Orientation 1 and orientation 1 drops rows with
             ' Orientation 2. The two groups are therefore restored separately, in the order H then
@@ -119,9 +119,9 @@ Public Class PMPageHandlerBreak
             End If
             ' The saved gap comes straight from BreakLineGap, so unlike BreakView there is no
             ' division by 1000. A zero gap is again replaced by 1e-9.
-            iGapOriginal = mdblOriginalBreakLineGap
-            If iGapOriginal = 0 Then iGapOriginal = 0.000000001
-            oDrawingView.BreakLineGap = iGapOriginal
+            dblGapOriginal = mdblOriginalBreakLineGap
+            If dblGapOriginal = 0 Then dblGapOriginal = 0.000000001
+            oDrawingView.BreakLineGap = dblGapOriginal
             bRet = swModDoc.Extension.SelectByID2(oDrawingView.Name, "DRAWINGVIEW", 0, 0, 0, False, 8, Nothing, 0)
             If Not oDrawingView.IsBroken Then
                 swDrawingDoc.BreakView()
@@ -189,17 +189,17 @@ Public Class PMPageHandlerBreak
 
         Dim swdoc As SolidWorks.Interop.sldworks.ModelDoc2
         swdoc = iSwApp.ActiveDoc
-        Dim dChromThickness As Double
+        Dim dblBreakLineGap As Double
 
         ' The document preference is scaled by 1000 for display. Scaled values under 0.1 show as
         ' 0.
-        dChromThickness = swdoc.GetUserPreferenceDoubleValue(11) * 1000
+        dblBreakLineGap = swdoc.GetUserPreferenceDoubleValue(11) * 1000
 
-        If dChromThickness < 0.1 Then
-            dChromThickness = 0
+        If dblBreakLineGap < 0.1 Then
+            dblBreakLineGap = 0
         End If
 
-        PMPNumberBoxBreakLineGap.Value = dChromThickness
+        PMPNumberBoxBreakLineGap.Value = dblBreakLineGap
         mbPMPAlreadyActivated = True
     End Sub
 
@@ -333,7 +333,7 @@ Public Class PMPageHandlerBreak
                 Dim i As Integer
                 Dim dblWidthOfView, dblHeightOfView, dblWidthOfSheet, dblHeightOfSheet As Double
                 Dim lViewSheet As Long
-                Dim bOnPropertyManagerPageClosePostBreak As Boolean
+                Dim bChangeViewToResolved As Boolean
                 Dim bRet As Boolean
                 Dim dblViewOutline() As Double
 
@@ -375,13 +375,13 @@ Public Class PMPageHandlerBreak
                                             Dim frmInstance As New frmChangeViewToResolved
                                             frmInstance.ShowDialog()
                                             If frmInstance.DialogResult = Windows.Forms.DialogResult.OK Then
-                                                bOnPropertyManagerPageClosePostBreak = True
+                                                bChangeViewToResolved = True
                                             ElseIf frmInstance.DialogResult = Windows.Forms.DialogResult.Cancel Then
-                                                bOnPropertyManagerPageClosePostBreak = False
+                                                bChangeViewToResolved = False
                                             Else
-                                                bOnPropertyManagerPageClosePostBreak = False
+                                                bChangeViewToResolved = False
                                             End If
-                                            My.Settings.bChangeViewToResolvedMode = bOnPropertyManagerPageClosePostBreak
+                                            My.Settings.bChangeViewToResolvedMode = bChangeViewToResolved
 
                                             If frmInstance.chkDontShowAgain.Checked Then
                                                 My.Settings.bChangeViewToResolvedModeShowDialog = False
@@ -389,9 +389,9 @@ Public Class PMPageHandlerBreak
                                             My.Settings.Save()
                                             frmInstance = Nothing
                                         Else
-                                            bOnPropertyManagerPageClosePostBreak = My.Settings.bChangeViewToResolvedMode
+                                            bChangeViewToResolved = My.Settings.bChangeViewToResolvedMode
                                         End If
-                                        If bOnPropertyManagerPageClosePostBreak Then
+                                        If bChangeViewToResolved Then
                                             swView.SetLightweightToResolved()
                                             OnSubmitSelection = True
                                         Else
@@ -649,11 +649,10 @@ Public Class PMPageHandlerBreak
     ''' </summary>
     ''' <param name="oSettings">Einstellungen des Benutzers</param>
     Public Sub BreakView(ByVal oSettings As PMPSettings)
-        Dim iGap As Double
+        Dim dblGap As Double
         Dim bRet As Boolean
         Dim swDrawingDoc As SolidWorks.Interop.sldworks.DrawingDoc
         Dim swModDoc As SolidWorks.Interop.sldworks.ModelDoc2
-        Dim pmpSettingsCopy As PMPSettings
         Dim swDrawingView As SolidWorks.Interop.sldworks.View = Nothing
         Dim tblOriginalBreakViews As DataTable
         Dim tblOriginalBreakViewsW As DataTable
@@ -661,10 +660,9 @@ Public Class PMPageHandlerBreak
 
         iSwApp.CommandInProgress = True
 
-        pmpSettingsCopy = oSettings
         swModDoc = iSwApp.ActiveDoc
         swDrawingDoc = swModDoc
-        swDrawingView = pmpSettingsCopy.moDrawingView
+        swDrawingView = oSettings.moDrawingView
         ' Remembering the view name lets a later selection of the same view reuse the
         ' investigation results.
         My.Settings.sLastViewName = swDrawingView.Name
@@ -674,9 +672,9 @@ Public Class PMPageHandlerBreak
             bRet = iSwApp.GetUserProgressBar(moProgressBar)
             bRet = moProgressBar.UpdateTitle("")
         End If
-        If pmpSettingsCopy.mbBreakViewHorinzontal Then
+        If oSettings.mbBreakViewHorinzontal Then
             BroVAst_Bruchkantenansicht1.mByteAlignment = 0
-        ElseIf pmpSettingsCopy.mbBreakViewVertical Then
+        ElseIf oSettings.mbBreakViewVertical Then
             BroVAst_Bruchkantenansicht1.mByteAlignment = 1
         End If
 
@@ -684,7 +682,7 @@ Public Class PMPageHandlerBreak
         ' module state read by the calculation and break helpers, so it must be set before each
         ' call. If neither flag is set it keeps its previous value, but both callers only call
         ' this method when at least one is set.
-        If pmpSettingsCopy.mbBreakViewHorinzontal And pmpSettingsCopy.mbBreakViewVertical Then
+        If oSettings.mbBreakViewHorinzontal And oSettings.mbBreakViewVertical Then
             BroVAst_Bruchkantenansicht1.mByteAlignment = 2
         End If
 
@@ -790,9 +788,9 @@ Public Class PMPageHandlerBreak
         ' The number box value is divided by 1000 here, reversing the factor applied in
         ' AfterActivation. Example: 5 becomes 0.005. A zero gap is never written: 1e-9 is used
         ' instead.
-        iGap = oSettings.mdblBreakLineGap / 1000
-        If iGap = 0 Then iGap = 0.000000001
-        swDrawingView.BreakLineGap = iGap
+        dblGap = oSettings.mdblBreakLineGap / 1000
+        If dblGap = 0 Then dblGap = 0.000000001
+        swDrawingView.BreakLineGap = dblGap
         bRet = swModDoc.Extension.SelectByID2(swDrawingView.Name, "DRAWINGVIEW", 0, 0, 0, False, 8, Nothing, 0)
 
         ' BreakView needs the view selected, which the SelectByID2 call above does. It is skipped
