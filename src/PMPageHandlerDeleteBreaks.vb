@@ -39,42 +39,42 @@ Public Class PMPageHandlerDeleteBreaks
 
         If mbOKbeforeClose Then
 
-            Dim bTemp As Boolean
+            Dim bRet As Boolean
 
             Dim oDrawingDoc As SolidWorks.Interop.sldworks.DrawingDoc
             oDrawingDoc = moModelDoc
 
-            Dim oSelectionVariables As SolidWorks.Interop.sldworks.SelectionMgr
-            oSelectionVariables = moModelDoc.SelectionManager
+            Dim oSelectionMgr As SolidWorks.Interop.sldworks.SelectionMgr
+            oSelectionMgr = moModelDoc.SelectionManager
 
             Dim iSelectionCount As Integer
-            ' The same value goes to the count and to each fetch, so both refer to the same set of
-            ' selected objects.
-            Dim iSelectType As Integer = 16
+            ' The mark of the page's selection box. The same value goes to the count and to each
+            ' fetch, so both refer to the same set of selected objects.
+            Dim iMark As Integer = 16
             Dim i As Integer
 
-            iSelectionCount = oSelectionVariables.GetSelectedObjectCount2(iSelectType)
+            iSelectionCount = oSelectionMgr.GetSelectedObjectCount2(iMark)
 
             Dim oSelectedView As SolidWorks.Interop.sldworks.View
             ' Bounds 0 To iSelectionCount give one slot more than needed, and the last slot stays
             ' Nothing. Selection indices start at 1, hence i - 1: three selected views fill slots
             ' 0 to 2.
-            Dim oView(0 To iSelectionCount) As SolidWorks.Interop.sldworks.View
+            Dim oViews(0 To iSelectionCount) As SolidWorks.Interop.sldworks.View
 
             If iSelectionCount = 0 Then
             Else
                 For i = 1 To iSelectionCount
-                    oView(i - 1) = oSelectionVariables.GetSelectedObject6(i, iSelectType)
+                    oViews(i - 1) = oSelectionMgr.GetSelectedObject6(i, iMark)
                 Next i
 
                 ' All views are read before the first deletion, so the selection is not queried
                 ' again while DeleteBreakLines runs. Empty slots are skipped.
                 For i = 1 To iSelectionCount
-                    oSelectedView = oView(i - 1)
+                    oSelectedView = oViews(i - 1)
 
                     If oSelectedView Is Nothing Then
                     Else
-                        bTemp = BroVAst_Bruchkantenansicht1.DeleteBreakLines(oDrawingDoc, oSelectedView, 2, iSwApp)
+                        bRet = BroVAst_Bruchkantenansicht1.DeleteBreakLines(oDrawingDoc, oSelectedView, 2, iSwApp)
                     End If
 
                 Next i
@@ -177,16 +177,16 @@ Public Class PMPageHandlerDeleteBreaks
 
                 Case swSelDRAWINGVIEWS
 
-                    Dim moView As SolidWorks.Interop.sldworks.View
+                    Dim oView As SolidWorks.Interop.sldworks.View
                     If Not Selection Is Nothing Then
-                        moView = CType(Selection, SolidWorks.Interop.sldworks.View)
+                        oView = CType(Selection, SolidWorks.Interop.sldworks.View)
                     Else
                         Return False
                     End If
 
                     If My.Settings.bInvestigateModelInsteadOfDrawingView Then
 
-                        If moView.IsLightweight Then
+                        If oView.IsLightweight Then
                             MsgBox(My.Resources.LanguageRes.PMPBreak_Selected_DrawingView_Lightweight)
                             Return False
                         Else
