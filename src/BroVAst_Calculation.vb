@@ -22,9 +22,7 @@ Module BroVAst_Calculation
         Dim oDrawingView As SolidWorks.Interop.sldworks.View
         Dim sOrientationName As String
 
-        Dim dtblPointsTemp As New DataTable
-        'Settings properties
-        Dim oSettings_local As PMPSettings
+        Dim tblGaps As New DataTable
         Dim oUserProgressBar As SolidWorks.Interop.sldworks.UserProgressBar = Nothing
         ''-------------------------------------------------
         ' Variablen Start
@@ -38,14 +36,13 @@ Module BroVAst_Calculation
         ' Working on a copy leaves the caller's table and its sort order untouched while columns
         ' and rows are removed here.
         tblPointsTemp = tblPointsInView.Copy
-        oSettings_local = oSettings
         '''Calculate the break - lines positions for all views
         If bShowProgressBar = True Then
             boolstatus = oSWApp.GetUserProgressBar(oUserProgressBar)
             ''Start the progressbar
             boolstatus = oUserProgressBar.Start(0, 100, "Calculating")
         End If
-        oDrawingView = oSettings_local.moDrawingView
+        oDrawingView = oSettings.moDrawingView
         sOrientationName = oDrawingView.GetOrientationName
 
         tblPointsTemp.DefaultView.Sort = "X ASC"
@@ -67,7 +64,7 @@ Module BroVAst_Calculation
         ' index 0.
         tblPointsTemp.Columns.Remove(tblPointsTemp.Columns(ByteAlignment))
         Dim alistRemove As New List(Of DataRow)
-        Dim dblValueX, dblValeY As Double
+        Dim dblLastKept, dblValue As Double
         If BroVAst_Bruchkantenansicht1.mbyteCoordCalc = 0 Then
             tblPointsTemp.DefaultView.Sort = "X ASC"
         ElseIf BroVAst_Bruchkantenansicht1.mbyteCoordCalc = 1 Then
@@ -79,15 +76,15 @@ Module BroVAst_Calculation
         ' one position. The comparison is against the last kept value, not the previous row. For
         ' example, 0, 0.0000008, 0.0000016 drops the middle value but keeps the third, which is
         ' 1.6e-6 from 0.
-        dblValueX = tblPointsTemp.Rows(0)(0)
+        dblLastKept = tblPointsTemp.Rows(0)(0)
         For Each oRow In tblPointsTemp.Rows
-            dblValeY = oRow(0)
+            dblValue = oRow(0)
             If iIndex = 0 Then
             Else
-                If Math.Abs(dblValueX - dblValeY) < 0.000001 Then
+                If Math.Abs(dblLastKept - dblValue) < 0.000001 Then
                     alistRemove.Add(oRow)
                 Else
-                    dblValueX = oRow(0)
+                    dblLastKept = oRow(0)
                 End If
             End If
             iIndex += 1
@@ -116,25 +113,25 @@ Module BroVAst_Calculation
 
         Dim dcolDelta As New DataColumn("Delta", GetType(Double))
         Dim dcolIndexNew As New DataColumn("Index", GetType(Long))
-        dtblPointsTemp.Columns.Add(dcolDelta)
-        dtblPointsTemp.Columns.Add(dcolIndexNew)
+        tblGaps.Columns.Add(dcolDelta)
+        tblGaps.Columns.Add(dcolIndexNew)
 
         ' One row per gap between neighbours: Delta is the distance and Index is the rank of the
         ' lower point. For example, coordinates 0, 10 and 100 give (10, 0) and (90, 1). With only
         ' one distinct coordinate no rows are made, and the result is an empty table with its
         ' columns.
         For iIndex = 1 To tblPointsTemp.Rows.Count - 1
-            oRow = dtblPointsTemp.NewRow
+            oRow = tblGaps.NewRow
             oRow(0) = tblPointsTemp.Rows(iIndex)(0) - tblPointsTemp.Rows(iIndex - 1)(0)
             oRow(1) = tblPointsTemp.Rows(iIndex - 1)("Index")
-            dtblPointsTemp.Rows.Add(oRow)
+            tblGaps.Rows.Add(oRow)
         Next iIndex
         ' Sorting by Delta descending puts the largest gaps at the top of the result.
-        dtblPointsTemp.DefaultView.Sort = "Delta DESC"
-        dtblPointsTemp = dtblPointsTemp.DefaultView.ToTable
+        tblGaps.DefaultView.Sort = "Delta DESC"
+        tblGaps = tblGaps.DefaultView.ToTable
 
-        Dim oView As DataView = Nothing
-        Dim oTblAll As New DataTable
+        Dim dvPoint As DataView = Nothing
+        Dim tblBreakViews As New DataTable
         Dim DcolStart As DataColumn
         Dim DcolEnd As DataColumn
         Dim DColStyle As DataColumn
@@ -143,36 +140,34 @@ Module BroVAst_Calculation
         DcolEnd = New DataColumn("Endposition", GetType(Double))
         DColStyle = New DataColumn("Style", GetType(Integer))
         DcolOrient = New DataColumn("Orientation", GetType(Integer))
-        oTblAll.Columns.Add(DcolStart)
-        oTblAll.Columns.Add(DcolEnd)
-        oTblAll.Columns.Add(DColStyle)
-        oTblAll.Columns.Add(DcolOrient)
+        tblBreakViews.Columns.Add(DcolStart)
+        tblBreakViews.Columns.Add(DcolEnd)
+        tblBreakViews.Columns.Add(DColStyle)
+        tblBreakViews.Columns.Add(DcolOrient)
 
-        Dim lValue As Long
-        For iIndex = 0 To dtblPointsTemp.Rows.Count - 1
-            oRow = oTblAll.NewRow
-            oView = Nothing
+        Dim lLowerIndex As Long
+        For iIndex = 0 To tblGaps.Rows.Count - 1
+            oRow = tblBreakViews.NewRow
+            dvPoint = Nothing
 
-            lValue = CLng(dtblPointsTemp.Rows(iIndex)(1))
-
-            lValue = CLng(dtblPointsTemp.Rows(iIndex)(1))
-            If lValue = tblPointsTemp.Rows.Count - 1 Then
+            lLowerIndex = CLng(tblGaps.Rows(iIndex)(1))
+            If lLowerIndex = tblPointsTemp.Rows.Count - 1 Then
 
             Else
                 ' The start is the point whose rank is the gap's Index, and the end is the point
                 ' at Index + 1. In the filter string "+" binds tighter than "&", so the rank is
                 ' incremented before it is appended.
-                oView = New DataView(tblPointsTemp, "Index = " & dtblPointsTemp.Rows(iIndex)(1), "", DataViewRowState.CurrentRows)
-                oRow.Item(0) = oView(0)(0)
-                oView = Nothing
+                dvPoint = New DataView(tblPointsTemp, "Index = " & tblGaps.Rows(iIndex)(1), "", DataViewRowState.CurrentRows)
+                oRow.Item(0) = dvPoint(0)(0)
+                dvPoint = Nothing
 
-                oView = New DataView(tblPointsTemp, "Index = " & dtblPointsTemp.Rows(iIndex)(1) + 1, "", DataViewRowState.CurrentRows)
-                oRow.Item(1) = oView(0)(0)
+                dvPoint = New DataView(tblPointsTemp, "Index = " & tblGaps.Rows(iIndex)(1) + 1, "", DataViewRowState.CurrentRows)
+                oRow.Item(1) = dvPoint(0)(0)
                 ' Orientation stores ByteAlignment, so the start and end values can be tied to the
                 ' axis they were measured on.
                 oRow.Item(2) = oSettings.miComboBreakLineStyle
                 oRow.Item(3) = ByteAlignment
-                oTblAll.Rows.Add(oRow)
+                tblBreakViews.Rows.Add(oRow)
             End If
 
             If bShowProgressBar = True Then
@@ -192,7 +187,7 @@ Module BroVAst_Calculation
             oUserProgressBar.End()
         End If
 
-        calcBreakView = oTblAll.Copy
+        calcBreakView = tblBreakViews.Copy
 
 
     End Function

@@ -9,7 +9,6 @@ Module BroVAst_Tansformation
 
         'dim values to transform vertices
         Dim swMathUtility As SolidWorks.Interop.sldworks.MathUtility
-        Dim TransformDataPoint As SolidWorks.Interop.sldworks.MathPoint
         Dim utransform_data As SolidWorks.Interop.sldworks.MathTransform
         Dim TempPoint As SolidWorks.Interop.sldworks.MathPoint
         Dim fx As Double
@@ -17,19 +16,11 @@ Module BroVAst_Tansformation
         Dim finvscale As Double
         Dim vViewXform As Object
         Dim vTransData As Object
-        Dim vTransformArray As Object
         Dim viewXform(15) As Double
         Dim returnPoint(2) As Double
-        Dim ScalePoint_bool As Boolean
-
-        'Disseminate data arg.
-        TransformDataPoint = swModelPoint
 
         'Get data from SWinterface
         swMathUtility = swApp.GetMathUtility
-
-        'Set Args. for internal use
-        ScalePoint_bool = ScalePoint
 
         'Now we get the transform and offset data from the view to the model space.
         vViewXform = pView.GetViewXform
@@ -57,16 +48,14 @@ Module BroVAst_Tansformation
         viewXform(15) = 0
 
         'Create the view (model-to-view) matrix
-        vTransformArray = viewXform
-        'Transform data
-        utransform_data = swMathUtility.CreateTransform(vTransformArray)
+        utransform_data = swMathUtility.CreateTransform(viewXform)
 
         If (utransform_data Is Nothing) Then
             MsgBox(My.Resources.LanguageRes.Msg_Error_Transform_is_Nothing)
         End If
 
         'Create transformed data
-        TempPoint = TransformDataPoint.MultiplyTransform(utransform_data)
+        TempPoint = swModelPoint.MultiplyTransform(utransform_data)
         vTransData = TempPoint.ArrayData
 
         ' Pick up X,Y and Z values (already transformed)
@@ -80,7 +69,7 @@ Module BroVAst_Tansformation
         returnPoint(2) = returnPoint(2) - 0
 
 
-        If ScalePoint_bool = True Then
+        If ScalePoint = True Then
             returnPoint(0) = returnPoint(0) / finvscale
             returnPoint(1) = returnPoint(1) / finvscale
             returnPoint(2) = returnPoint(2) / finvscale
