@@ -157,11 +157,11 @@ Module BroVAst_Calculation
                 ' The start is the point whose rank is the gap's Index, and the end is the point
                 ' at Index + 1. In the filter string "+" binds tighter than "&", so the rank is
                 ' incremented before it is appended.
-                dvPoint = New DataView(tblPointsTemp, "Index = " & tblGaps.Rows(iIndex)(1), "", DataViewRowState.CurrentRows)
+                dvPoint = New DataView(tblPointsTemp, "Index = " & lLowerIndex, "", DataViewRowState.CurrentRows)
                 oRow.Item(0) = dvPoint(0)(0)
                 dvPoint = Nothing
 
-                dvPoint = New DataView(tblPointsTemp, "Index = " & tblGaps.Rows(iIndex)(1) + 1, "", DataViewRowState.CurrentRows)
+                dvPoint = New DataView(tblPointsTemp, "Index = " & lLowerIndex + 1, "", DataViewRowState.CurrentRows)
                 oRow.Item(1) = dvPoint(0)(0)
                 ' Orientation stores ByteAlignment, so the start and end values can be tied to the
                 ' axis they were measured on.
